@@ -1,0 +1,193 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmDatiPale
+    Inherits System.Windows.Forms.Form
+
+    'Form esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Richiesto da Progettazione Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: la procedura che segue è richiesta da Progettazione Windows Form
+    'Può essere modificata in Progettazione Windows Form.  
+    'Non modificarla nell'editor del codice.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDatiPale))
+        Me.grdGlobale = New System.Windows.Forms.TableLayoutPanel()
+        Me.lblDatiUtente = New System.Windows.Forms.Label()
+        Me.grd2 = New System.Windows.Forms.TableLayoutPanel()
+        Me.cmdAggiungi = New System.Windows.Forms.Button()
+        Me.tabPale = New System.Windows.Forms.TabControl()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.cmdAvanti = New System.Windows.Forms.Button()
+        Me.cmdOreOperai = New System.Windows.Forms.Button()
+        Me.grdGlobale.SuspendLayout()
+        Me.grd2.SuspendLayout()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'grdGlobale
+        '
+        Me.grdGlobale.ColumnCount = 1
+        Me.grdGlobale.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.grdGlobale.Controls.Add(Me.lblDatiUtente, 0, 0)
+        Me.grdGlobale.Controls.Add(Me.grd2, 0, 2)
+        Me.grdGlobale.Controls.Add(Me.TableLayoutPanel1, 0, 3)
+        Me.grdGlobale.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.grdGlobale.Location = New System.Drawing.Point(0, 0)
+        Me.grdGlobale.Name = "grdGlobale"
+        Me.grdGlobale.RowCount = 4
+        Me.grdGlobale.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 10.0!))
+        Me.grdGlobale.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 0.0!))
+        Me.grdGlobale.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 82.0!))
+        Me.grdGlobale.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 8.0!))
+        Me.grdGlobale.Size = New System.Drawing.Size(1008, 732)
+        Me.grdGlobale.TabIndex = 3
+        '
+        'lblDatiUtente
+        '
+        Me.lblDatiUtente.AutoSize = True
+        Me.lblDatiUtente.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblDatiUtente.Font = New System.Drawing.Font("Arial Black", 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblDatiUtente.ForeColor = System.Drawing.Color.Blue
+        Me.lblDatiUtente.Location = New System.Drawing.Point(3, 0)
+        Me.lblDatiUtente.Name = "lblDatiUtente"
+        Me.lblDatiUtente.Size = New System.Drawing.Size(1002, 73)
+        Me.lblDatiUtente.TabIndex = 0
+        Me.lblDatiUtente.Text = "DATI CAPOTURNO (COGNOME NOME) DATA INSERIMENTO TURNO"
+        Me.lblDatiUtente.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'grd2
+        '
+        Me.grd2.ColumnCount = 3
+        Me.grd2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.grd2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.grd2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.grd2.Controls.Add(Me.cmdAggiungi, 2, 0)
+        Me.grd2.Controls.Add(Me.tabPale, 0, 1)
+        Me.grd2.Controls.Add(Me.Label1, 0, 0)
+        Me.grd2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.grd2.Location = New System.Drawing.Point(3, 76)
+        Me.grd2.Name = "grd2"
+        Me.grd2.RowCount = 2
+        Me.grd2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 10.0!))
+        Me.grd2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 90.0!))
+        Me.grd2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.grd2.Size = New System.Drawing.Size(1002, 594)
+        Me.grd2.TabIndex = 4
+        '
+        'cmdAggiungi
+        '
+        Me.cmdAggiungi.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.cmdAggiungi.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdAggiungi.Image = CType(resources.GetObject("cmdAggiungi.Image"), System.Drawing.Image)
+        Me.cmdAggiungi.Location = New System.Drawing.Point(665, 3)
+        Me.cmdAggiungi.Name = "cmdAggiungi"
+        Me.cmdAggiungi.Size = New System.Drawing.Size(334, 53)
+        Me.cmdAggiungi.TabIndex = 2
+        Me.cmdAggiungi.Text = "Aggiungi dati pala"
+        Me.cmdAggiungi.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.cmdAggiungi.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdAggiungi.UseVisualStyleBackColor = True
+        '
+        'tabPale
+        '
+        Me.grd2.SetColumnSpan(Me.tabPale, 3)
+        Me.tabPale.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tabPale.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tabPale.Location = New System.Drawing.Point(3, 62)
+        Me.tabPale.Name = "tabPale"
+        Me.tabPale.SelectedIndex = 0
+        Me.tabPale.Size = New System.Drawing.Size(996, 529)
+        Me.tabPale.TabIndex = 3
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.grd2.SetColumnSpan(Me.Label1, 2)
+        Me.Label1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label1.Font = New System.Drawing.Font("Arial Black", 27.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.White
+        Me.Label1.Location = New System.Drawing.Point(3, 0)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(656, 59)
+        Me.Label1.TabIndex = 4
+        Me.Label1.Text = "Dati Utilizzo Pale"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.cmdAvanti, 1, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.cmdOreOperai, 0, 0)
+        Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(3, 676)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(1002, 53)
+        Me.TableLayoutPanel1.TabIndex = 5
+        '
+        'cmdAvanti
+        '
+        Me.cmdAvanti.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.cmdAvanti.Font = New System.Drawing.Font("Arial Black", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdAvanti.Location = New System.Drawing.Point(504, 3)
+        Me.cmdAvanti.Name = "cmdAvanti"
+        Me.cmdAvanti.Size = New System.Drawing.Size(495, 47)
+        Me.cmdAvanti.TabIndex = 4
+        Me.cmdAvanti.Text = "CONFERMA E PROCEDI"
+        Me.cmdAvanti.UseVisualStyleBackColor = True
+        '
+        'cmdOreOperai
+        '
+        Me.cmdOreOperai.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.cmdOreOperai.Font = New System.Drawing.Font("Arial Black", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdOreOperai.Location = New System.Drawing.Point(3, 3)
+        Me.cmdOreOperai.Name = "cmdOreOperai"
+        Me.cmdOreOperai.Size = New System.Drawing.Size(495, 47)
+        Me.cmdOreOperai.TabIndex = 0
+        Me.cmdOreOperai.Text = "MODIFICA ORE OPERAI"
+        Me.cmdOreOperai.UseVisualStyleBackColor = True
+        '
+        'frmDatiPale
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(47, Byte), Integer), CType(CType(47, Byte), Integer), CType(CType(47, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(1008, 732)
+        Me.Controls.Add(Me.grdGlobale)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmDatiPale"
+        Me.Text = "Inserimento dati pale"
+        Me.grdGlobale.ResumeLayout(False)
+        Me.grdGlobale.PerformLayout()
+        Me.grd2.ResumeLayout(False)
+        Me.grd2.PerformLayout()
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents grdGlobale As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblDatiUtente As System.Windows.Forms.Label
+    Friend WithEvents grd2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cmdAggiungi As System.Windows.Forms.Button
+    Friend WithEvents tabPale As System.Windows.Forms.TabControl
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cmdAvanti As System.Windows.Forms.Button
+    Friend WithEvents cmdOreOperai As System.Windows.Forms.Button
+End Class
