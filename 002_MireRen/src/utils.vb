@@ -90,6 +90,36 @@ Public Class utils
     End Function
 
     ''' <summary>
+    ''' As EseguiSql, with the values passed as parameters of the command instead of in the text.
+    ''' </summary>
+    Sub EseguiSql(ByVal sql As String, ByVal ParamArray parametri() As SqlParameter)
+        Dim cm As New SqlCommand(sql, cn)
+        cm.Parameters.AddRange(parametri)
+        Try
+            ApriConnessione()
+            cm.ExecuteNonQuery()
+            ChiudiConnessione()
+        Catch ex As Exception
+            Throw New Exception("Errore esecuzione comando sql " & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As LeggiDatiDT, with the values passed as parameters of the command instead of in the text.
+    ''' </summary>
+    Function LeggiDatiDT(ByVal sql As String, ByVal ParamArray parametri() As SqlParameter) As DataTable
+        Dim cm As New SqlCommand(sql, cn)
+        Dim dt As New DataTable
+        cm.Parameters.AddRange(parametri)
+        Try
+            Call New SqlDataAdapter(cm).Fill(dt)
+            Return dt
+        Catch ex As Exception
+            Throw New Exception(ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
     ''' The connection must already be open. The caller must close the returned reader before
     ''' ChiudiConnessione, because the reader holds the connection while it is open.
     ''' </summary>

@@ -32,7 +32,7 @@ Public Class utilizzoPala
 
     Private Sub CaricaPale()
         Dim sql As String
-        Dim db As New MireRen.Database
+        Dim db As New Database
         Dim datoPala As DatiPala
 
         cmbPala.Items.Clear()
@@ -220,7 +220,7 @@ Public Class utilizzoPala
     Public Function AggiornaDati() As Integer
         Dim retVal As Integer
         Dim sql As String
-        Dim db As New MireRen.Database
+        Dim db As New Database
         Dim pala As DatiPala = CType(datiPale.Item(cmbPala.SelectedIndex), DatiPala)
         sql = "update estrazione set pala = " + pala.id.ToString()
         sql += ", ore = " + mdlFunzioni.ConvertiAPunto(cmbOre.Text)
@@ -248,7 +248,7 @@ Public Class utilizzoPala
     Private Function InserisciDati() As Integer
         Dim retVal As Integer
         Dim sql As String
-        Dim db As New MireRen.Database
+        Dim db As New Database
         Dim pala As DatiPala = CType(datiPale.Item(cmbPala.SelectedIndex), DatiPala)
         Dim reader As SqlClient.SqlDataReader
         sql = "select max(id) from estrazione"
@@ -292,7 +292,7 @@ Public Class utilizzoPala
 
     Private Sub cmdEliminaControllo_Click(sender As Object, e As EventArgs) Handles cmdEliminaControllo.Click
         Dim sql As String
-        Dim db As New MireRen.Database
+        Dim db As New Database
 
         ' Disabling first stops a second click from sending another delete. It stays disabled if
         ' the delete fails.

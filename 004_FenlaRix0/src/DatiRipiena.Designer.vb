@@ -108,7 +108,6 @@ Partial Class DatiRipiena
         Me.tabRipiena.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tabRipiena.Location = New System.Drawing.Point(3, 62)
         Me.tabRipiena.Name = "tabRipiena"
-        Me.tabRipiena.SelectedIndex = 0
         Me.tabRipiena.Size = New System.Drawing.Size(1014, 529)
         Me.tabRipiena.TabIndex = 3
         '

@@ -108,7 +108,6 @@ Partial Class datiEsplosivo
         Me.tabEsplosivi.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tabEsplosivi.Location = New System.Drawing.Point(3, 65)
         Me.tabEsplosivi.Name = "tabEsplosivi"
-        Me.tabEsplosivi.SelectedIndex = 0
         Me.tabEsplosivi.Size = New System.Drawing.Size(1012, 555)
         Me.tabEsplosivi.TabIndex = 3
         '

@@ -108,7 +108,6 @@ Partial Class datiMacchine
         Me.tabMacchine.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tabMacchine.Location = New System.Drawing.Point(3, 62)
         Me.tabMacchine.Name = "tabMacchine"
-        Me.tabMacchine.SelectedIndex = 0
         Me.tabMacchine.Size = New System.Drawing.Size(996, 529)
         Me.tabMacchine.TabIndex = 3
         '

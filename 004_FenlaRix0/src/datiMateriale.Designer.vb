@@ -94,7 +94,6 @@ Partial Class datiMateriale
         Me.tabMateriali.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tabMateriali.Location = New System.Drawing.Point(3, 62)
         Me.tabMateriali.Name = "tabMateriali"
-        Me.tabMateriali.SelectedIndex = 0
         Me.tabMateriali.Size = New System.Drawing.Size(996, 529)
         Me.tabMateriali.TabIndex = 3
         '

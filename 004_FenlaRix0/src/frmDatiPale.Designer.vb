@@ -108,7 +108,6 @@ Partial Class frmDatiPale
         Me.tabPale.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tabPale.Location = New System.Drawing.Point(3, 62)
         Me.tabPale.Name = "tabPale"
-        Me.tabPale.SelectedIndex = 0
         Me.tabPale.Size = New System.Drawing.Size(996, 529)
         Me.tabPale.TabIndex = 3
         '

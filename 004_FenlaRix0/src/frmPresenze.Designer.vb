@@ -85,7 +85,6 @@ Partial Class frmPresenze
         Me.TabellaPresenze.HotTrack = True
         Me.TabellaPresenze.Location = New System.Drawing.Point(3, 151)
         Me.TabellaPresenze.Name = "TabellaPresenze"
-        Me.TabellaPresenze.SelectedIndex = 0
         Me.TabellaPresenze.Size = New System.Drawing.Size(789, 457)
         Me.TabellaPresenze.TabIndex = 2
         '

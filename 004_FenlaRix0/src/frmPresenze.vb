@@ -92,7 +92,7 @@ Public Class frmPresenze
     ''' </summary>
     Public Sub CaricaOperai()
         numOperai = 0
-        With mdlVariabili
+        With New With {ElencoOperaiTurno, ElencoCompletoOperai, idTurnoCorrente, DataInserimento}
             For Each g As operaio In .ElencoOperaiTurno.Values
                 Dim numeroTab As Integer = Int(numOperai / operaiPerPagina)
                 Dim controlloOperaio As New StatoPresenza(g.getMatricola, g.GetCognome, g.GetNome, .idTurnoCorrente, .DataInserimento, numeroTab)
@@ -108,7 +108,7 @@ Public Class frmPresenze
     End Sub
 
     Public Sub AggiornaOperaiVisualizzati()
-        With mdlVariabili
+        With New With {ElencoOperaiTurno, ElencoCompletoOperai, idTurnoCorrente, DataInserimento}
             'rimuove gli operai non più selezionati
             For Each scheda As TabPage In Me.TabellaPresenze.TabPages
                 Dim schedaControlli As TableLayoutPanel = scheda.Controls(0)

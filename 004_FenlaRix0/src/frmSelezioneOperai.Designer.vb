@@ -82,7 +82,6 @@ Partial Class frmSelezioneOperai
         Me.ElencoOperai.HotTrack = True
         Me.ElencoOperai.Location = New System.Drawing.Point(3, 143)
         Me.ElencoOperai.Name = "ElencoOperai"
-        Me.ElencoOperai.SelectedIndex = 0
         Me.ElencoOperai.Size = New System.Drawing.Size(886, 430)
         Me.ElencoOperai.TabIndex = 2
         '
