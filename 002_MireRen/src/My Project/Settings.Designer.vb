@@ -5,8 +5,8 @@ Option Explicit On
 Namespace My
 
     ''' <summary>
-    ''' This library's own settings, read from the section applicationSettings/MireRen.My.MySettings of the
-    ''' host program's config file.
+    ''' The library's own settings, read from the section applicationSettings/&lt;root namespace&gt;.My.MySettings
+    ''' of the host program's config file. MireRen and PMControls both compile this file.
     ''' </summary>
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "10.0.0.0")>  _
@@ -37,9 +37,9 @@ Namespace My
     Friend Module MySettingsProperty
 
         <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
-        Friend ReadOnly Property Settings() As Global.MireRen.My.MySettings
+        Friend ReadOnly Property Settings() As MySettings
             Get
-                Return Global.MireRen.My.MySettings.Default
+                Return MySettings.Default
             End Get
         End Property
     End Module
