@@ -31,6 +31,18 @@ Public Class Lavori10Tests
         Return TestDb.Leggi(sql, valori).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
     End Function
 
+    ''' <summary>
+    ''' The program on the base rows, logged in on the day, with the menu of the communications to
+    ''' the personnel office open.
+    ''' </summary>
+    Private Shared Function MenuPersonale(ByVal giorno As Date) As Programma
+        Sessione.Base()
+        Dim p As New Programma
+        Sessione.AccediAlMenu(p, giorno)
+        p.Esegui(Sub() Forms.frmMenuProduzione.cmdComunicazioniPersonale.PerformClick())
+        Return p
+    End Function
+
     Private Shared Function Colonna(ByVal griglia As DataGridView, ByVal nome As String) As String()
         Return griglia.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(nome).Value)).ToArray
     End Function
@@ -43,14 +55,10 @@ Public Class Lavori10Tests
     ''' </summary>
     <Fact>
     Public Sub IndennitaAssegnateRiepilogateEEliminate()
-        Sessione.Base()
-        TestDb.Esegui("insert into indennita (id, descrizione, attivo) values (1, 'NOTTURNA', 1), (2, 'DISAGIO', 1), (3, 'VECCHIA', 0)")
-        TestDb.Esegui("insert into indennita_assegnate (id_indennita, matricola_operaio, matricola_capoturno, numero, data, note) values (1, '12', '99', 1, @p0, '')", Lunedi)
-
-        Using p As New Programma
-            Sessione.AccediAlMenu(p, Lunedi)
+        Using p As Programma = MenuPersonale(Lunedi)
+            TestDb.Esegui("insert into indennita (id, descrizione, attivo) values (1, 'NOTTURNA', 1), (2, 'DISAGIO', 1), (3, 'VECCHIA', 0)")
+            TestDb.Esegui("insert into indennita_assegnate (id_indennita, matricola_operaio, matricola_capoturno, numero, data, note) values (1, '12', '99', 1, @p0, '')", Lunedi)
             p.Esegui(Sub()
-                         Forms.frmMenuProduzione.cmdComunicazioniPersonale.PerformClick()
                          Forms.frmMenuInserimentiPersonale.cmdIndennita.PerformClick()
                          Dim f As frmIndennita = Forms.frmIndennita
                          Assert.Equal({"DISAGIO", "NOTTURNA"}, f.lstIndennita.Items.Cast(Of String))
@@ -97,13 +105,9 @@ Public Class Lavori10Tests
     ''' </summary>
     <Fact>
     Public Sub AnomaliaRegistrataEdEliminataSoloDalSuoCapoturno()
-        Sessione.Base()
-        TestDb.Esegui("insert into anomalie_presenze_operai (Matricola, Data, TipoVariazione, Note, MatricolaCapoturno) values ('12', @p0, 'Ritardo', '', '14')", Lunedi)
-
-        Using p As New Programma
-            Sessione.AccediAlMenu(p, Lunedi)
+        Using p As Programma = MenuPersonale(Lunedi)
+            TestDb.Esegui("insert into anomalie_presenze_operai (Matricola, Data, TipoVariazione, Note, MatricolaCapoturno) values ('12', @p0, 'Ritardo', '', '14')", Lunedi)
             p.Esegui(Sub()
-                         Forms.frmMenuProduzione.cmdComunicazioniPersonale.PerformClick()
                          Forms.frmMenuInserimentiPersonale.cmdAssenzeAnomalie.PerformClick()
                          Dim f As frmAnomaliePresenze = Forms.frmAnomaliePresenze
                          f.cmbOperaio.SelectedIndex = f.cmbOperaio.Items.IndexOf("Bianchi Luca")
@@ -134,13 +138,8 @@ Public Class Lavori10Tests
     ''' </summary>
     <Fact>
     Public Sub PresenzeSabatoRifiutateFuoriDalSabato()
-        Sessione.Base()
-        Using p As New Programma
-            Sessione.AccediAlMenu(p, Lunedi)
-            p.Esegui(Sub()
-                         Forms.frmMenuProduzione.cmdComunicazioniPersonale.PerformClick()
-                         Forms.frmMenuInserimentiPersonale.cmdPresenzeSabati.PerformClick()
-                     End Sub)
+        Using p As Programma = MenuPersonale(Lunedi)
+            p.Esegui(Sub() Forms.frmMenuInserimentiPersonale.cmdPresenzeSabati.PerformClick())
             Assert.Equal({"|La data di inserimento corrente deve essere sabato! Data attuale: 14/12/2026"}, p.Messaggi)
             Assert.False(p.Leggi(Function() Aperta(Of frmPresenzeSabato)()))
         End Using
@@ -153,14 +152,10 @@ Public Class Lavori10Tests
     <Fact>
     Public Sub PresenzeSabatoRegistrateDiSabato()
         Dim sabato As New Date(2026, 12, 19)
-        Sessione.Base()
-        TestDb.Esegui("insert into presenza (id, data, settimana, matricola, stato, turno, ore_tot, sabato, primo_turno_sabato, secondo_turno_sabato) values " &
-                      "(100, @p0, 51, '14', 0, 2, 4, 1, 1, 0), (101, @p0, 51, '14', 0, 2, 8, 1, 0, 1)", sabato)
-
-        Using p As New Programma
-            Sessione.AccediAlMenu(p, sabato)
+        Using p As Programma = MenuPersonale(sabato)
+            TestDb.Esegui("insert into presenza (id, data, settimana, matricola, stato, turno, ore_tot, sabato, primo_turno_sabato, secondo_turno_sabato) values " &
+                          "(100, @p0, 51, '14', 0, 2, 4, 1, 1, 0), (101, @p0, 51, '14', 0, 2, 8, 1, 0, 1)", sabato)
             p.Esegui(Sub()
-                         Forms.frmMenuProduzione.cmdComunicazioniPersonale.PerformClick()
                          Forms.frmMenuInserimentiPersonale.cmdPresenzeSabati.PerformClick()
                          Dim f As frmPresenzeSabato = Forms.frmPresenzeSabato
                          f.cmbTurnoSabato.SelectedIndex = 0
