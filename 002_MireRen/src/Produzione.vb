@@ -438,8 +438,8 @@ Public Class Produzione
                 .totaleTalco.totEstSud = .totaleTalco.estsudSottoCemento + .totaleTalco.estsudSottoTalco
                 .totaleTalco.totEstNord = .totaleTalco.estnordSottoCemento + .totaleTalco.estnordSottoTalco
                 .totaleTalco.totEstensioneSud = .totaleTalco.estensioneSudSC + .totaleTalco.estensioneSudST
-                .totaleTalco.totSottoTalco = .totaleTalco.nordSottoTalco + .totaleTalco.sudSottoTalco
-                .totaleTalco.totSottoCemento = .totaleTalco.nordSottoCemento + .totaleTalco.sudSottoCemento
+                .totaleTalco.totSottoTalco = .totaleTalco.nordSottoTalco + .totaleTalco.sudSottoTalco + .totaleTalco.estsudSottoTalco + .totaleTalco.estnordSottoTalco
+                .totaleTalco.totSottoCemento = .totaleTalco.nordSottoCemento + .totaleTalco.sudSottoCemento + .totaleTalco.estsudSottoCemento + .totaleTalco.estnordSottoCemento
                 .totaleTalco.totale = .totaleTalco.totNord + .totaleTalco.totSud + .totaleTalco.totEstSud + .totaleTalco.totEstNord
 
             End With
