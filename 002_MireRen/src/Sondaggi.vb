@@ -143,7 +143,8 @@ Public Class Sondaggi
         Dim RecordSondaggio As recordSondaggi
 
         richiesta = "select s.id, c.id as idC, c.nome as descC, s.nome, inizio_foro, fine_foro, metri, turni " & _
-                    "from sondaggi as s left join cantiere as c on s.cantiere = c.id "
+                    "from sondaggi as s left join cantiere as c on s.cantiere = c.id " & _
+                    "where fine_foro >= '" & utility.RestituisciData(dataInizio, True) & "' and inizio_foro <= '" & utility.RestituisciData(dataFine, True) & "'"
 
         Try
 
