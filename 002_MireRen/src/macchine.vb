@@ -79,7 +79,7 @@ Public Class Macchine
         elencoMacchineFermeOfficina.Clear()
         elencoMacchineInattive.Clear()
 
-        cmd = "select m.id as idM, fm.id as idFm, m.descrizione, e.tonnellateBenna as tonnellate, m.gasolio, m.attiva, m.mq, m.portata, m.tipo, m.posizione, m.codice, m.visibile_capiturno, m.visibile_officina, m.cdc_officina from macchine as m inner join fermo_macchine_officina fm on m.id = fm.id_macchina where m.id in (select id_macchina from fermo_macchine_officina where data_a is null)"
+        cmd = "select m.id as idM, fm.id as idFm, m.descrizione, m.tonnellate, m.gasolio, m.attiva, m.mq, m.portata, m.tipo, m.posizione, m.codice, m.visibile_capiturno, m.visibile_officina, m.cdc_officina, m.SpecificaAttivita from macchine as m inner join fermo_macchine_officina fm on m.id = fm.id_macchina where fm.data_a is null"
 
         Try
             utility.ApriConnessione()
