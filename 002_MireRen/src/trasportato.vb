@@ -374,7 +374,7 @@ Public Class Trasportato
                 Dati.Close()
                 utility.ChiudiConnessione()
 
-                If Not prodottoPresente Then
+                If totProd.prodTotale > 0 AndAlso Not prodottoPresente Then
                     'definizione della query di inserimento base del form con date < data del movimento modificato
                     Sql = "insert into trasportato (id, giorno, prod_nord, prod_sud, prod_estsud, prod_estnord, trasp_nord, trasp_sud, trasp_estsud, trasp_estnord, stock_nord, stock_sud , stock_estsud, stock_estnord) "
                     Sql += "values (" + CStr(getMaxId() + 1)
@@ -400,7 +400,7 @@ Public Class Trasportato
 
             ' There is no upper date bound, so days after data are recalculated too, until a fixed
             ' row stops the collection.
-            Sql = "select * from trasportato where giorno > '" + utility.RestituisciData(dataInizioRicalcolo, True) + "'"
+            Sql = "select * from trasportato where giorno > '" + utility.RestituisciData(dataInizioRicalcolo, True) + "' order by giorno"
 
             utility.ApriConnessione()
             Dati = utility.LeggiDati(Sql)
