@@ -34,8 +34,7 @@ Public Class lavoroOperai
     End Structure
 
     ''' <summary>
-    ''' Returns hours for reports dated strictly between the two bounds, so both bound dates are
-    ''' excluded, unlike in CalcolaOreOperai.
+    ''' Returns hours for reports dated from dataInizio to dataFine, both included.
     ''' </summary>
     Public Function GetDettagliOperai(ByVal dataInizio As DateTime, ByVal dataFine As DateTime) As List(Of dettagliOperai)
         Dim sql As String
@@ -53,8 +52,8 @@ Public Class lavoroOperai
         ' The left join keeps reports without worker rows. Their SUM is NULL and is shown below as
         ' 0 hours.
         sql &= "left join cdc_operai as cdc on cdc.rapportino = r.id "
-        sql &= "where r.data > '" & utility.RestituisciData(dataInizio, True) & "' "
-        sql &= "and r.data < '" & utility.RestituisciData(dataFine, True) & "' "
+        sql &= "where r.data >= '" & utility.RestituisciData(dataInizio, True) & "' "
+        sql &= "and r.data <= '" & utility.RestituisciData(dataFine, True) & "' "
         ' Grouping is by these descriptive values, not by report id. Two reports in the range with
         ' identical values merge into one row with their hours summed.
         sql &= "group by t.nome, o.cognome, o.nome, liv.descrizione, c.nome, l.descrizione, r.sotto_talco, r.sotto_cemento, dettaglio_turno"
