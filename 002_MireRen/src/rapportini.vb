@@ -68,8 +68,8 @@ Public Class rapportini
         Dim sql As String
 
         ' Single quotes are doubled so that text values stay inside their SQL literals.
-        sql = "update rapportino set turno = '" & Replace(tempRapportino.turno, "'", "''")
-        sql &= "', capoturno = '" & Replace(tempRapportino.matCapoturno, "'", "''")
+        sql = "update rapportino set turno = (select id from turno where nome = '" & Replace(tempRapportino.turno, "'", "''")
+        sql &= "'), capoturno = '" & Replace(tempRapportino.matCapoturno, "'", "''")
         sql &= "', cantiere = " & tempRapportino.idCantiere
         sql &= ", lavoro = " & tempRapportino.idLavoro
         sql &= ", coefficiente = " & utility.ConvertiAPunto(tempRapportino.coefficiente)
@@ -120,7 +120,7 @@ Public Class rapportini
 
         ' Grouping includes e.tonnellateBenna, so a report whose extraction rows use different
         ' bucket tonnages comes back as several rows with the same r.id.
-        sql = "select r.id, r.data, r.settimana, t.nome as turno, o.matricola, o.cognome, o.nome, c.nome as cantiere, c.zona, l.descrizione as lavoro, "
+        sql = "select r.id, r.data, r.settimana, t.nome as turno, o.matricola, o.cognome, o.nome, c.nome as cantiere, r.cantiere as idCantiere, c.zona, l.descrizione as lavoro, r.lavoro as idLavoro, "
         sql &= "r.coefficiente, r.ore_tot, r.sotto_talco, r.sotto_cemento, r.dettaglio_turno, r.sabato, r.metri_scavo, "
         sql &= "sum(e.bianco) as bianco, sum(e.grigio) as grigio, sum(e.doc) as doc, sum(e.sterile) as sterile, e.tonnellateBenna as tonnellate, r.effettuato_avanzamento "
         ' The left join keeps reports with no extraction rows; their sums are null and are read as
@@ -133,7 +133,7 @@ Public Class rapportini
         sql &= "left join lavoro as l on r.lavoro = l.id "
         sql &= "where r.data >= '" & utility.RestituisciData(dataInizio, True)
         sql &= "' and r.data <= '" & utility.RestituisciData(dataFine, True) & "' "
-        sql &= "group by r.id, r.data, r.settimana, t.nome, o.matricola, o.cognome, o.nome, c.nome, c.zona, l.descrizione, "
+        sql &= "group by r.id, r.data, r.settimana, t.nome, o.matricola, o.cognome, o.nome, c.nome, r.cantiere, c.zona, l.descrizione, r.lavoro, "
         sql &= "r.coefficiente, r.ore_tot, r.sotto_talco, r.sotto_cemento, r.dettaglio_turno, r.sabato, r.metri_scavo, e.tonnellateBenna, r.effettuato_avanzamento"
         Try
             utility.ApriConnessione()
@@ -148,8 +148,10 @@ Public Class rapportini
                 tempRapportino.matCapoturno = myReader("matricola")
                 tempRapportino.nominativoCapoturno = myReader("cognome") & " " & myReader("nome")
                 tempRapportino.descCantiere = myReader("cantiere")
+                tempRapportino.idCantiere = myReader("idCantiere")
                 tempRapportino.zona = myReader("zona")
                 tempRapportino.descLavoro = myReader("lavoro")
+                tempRapportino.idLavoro = myReader("idLavoro")
                 tempRapportino.coefficiente = myReader("coefficiente")
                 tempRapportino.oreTot = myReader("ore_tot")
                 If IsDBNull(myReader("sotto_talco")) Then tempRapportino.sottoTalco = False Else tempRapportino.sottoTalco = myReader("sotto_talco")
