@@ -23,7 +23,7 @@ Public Class DatiRipiena
         'SVUOTO I CONTROLLI ESISTENTI
         If tabRipiena.TabPages.Count > 0 Then
             For i As Integer = 0 To tabRipiena.TabPages.Count - 1
-                tabRipiena.TabPages(i).Controls.Clear()
+                tabRipiena.TabPages(i).Controls(0).Controls.Clear()
             Next
             Me.RicompattaControlli()
         End If

@@ -49,7 +49,7 @@ Public Class datiEsplosivo
         'pulisco le tab
         If tabEsplosivi.TabPages.Count > 0 Then
             For i = 0 To tabEsplosivi.TabPages.Count - 1
-                tabEsplosivi.TabPages(i).Controls.Clear()
+                tabEsplosivi.TabPages(i).Controls(0).Controls.Clear()
             Next
 
             ' With every page now empty, this drops the page after the first, if any, and keeps

@@ -46,7 +46,7 @@ Public Class datiMacchine
         'alcuna operazione speciale per i dati presenti nel database
         If tabMacchine.TabPages.Count > 0 Then
             For j = 0 To tabMacchine.TabPages.Count - 1
-                tabMacchine.TabPages(j).Controls.Clear()
+                tabMacchine.TabPages(j).Controls(0).Controls.Clear()
             Next
             RicompattaControlli()
         End If

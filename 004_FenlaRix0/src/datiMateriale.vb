@@ -17,7 +17,7 @@ Public Class datiMateriale
 
         If tabMateriali.TabPages.Count > 0 Then
             For n As Integer = 0 To tabMateriali.TabPages.Count - 1
-                tabMateriali.TabPages(n).Controls.Clear()
+                tabMateriali.TabPages(n).Controls(0).Controls.Clear()
             Next
             'Rimuove i tabbedPages (tranne uno)
             RicompattaControlli()

@@ -17,7 +17,7 @@ Public Class frmDatiPale
 
         If tabPale.TabPages.Count > 0 Then
             For i As Integer = 0 To tabPale.TabPages.Count - 1
-                tabPale.TabPages(i).Controls.Clear()
+                tabPale.TabPages(i).Controls(0).Controls.Clear()
             Next
             RicompattaControlli()
         End If
