@@ -1348,9 +1348,9 @@ postOperaiGenerale:
                     colonna = 11
                     wSheet.Cells(indiceColonna, colonna) = lettore("bianco")
                     colonna = 12
-                    wSheet.Cells(indiceColonna, colonna) = lettore("grigio")
-                    colonna = 13
                     wSheet.Cells(indiceColonna, colonna) = lettore("doc")
+                    colonna = 13
+                    wSheet.Cells(indiceColonna, colonna) = lettore("grigio")
                     colonna = 14
                     wSheet.Cells(indiceColonna, colonna) = lettore("sterile")
 
