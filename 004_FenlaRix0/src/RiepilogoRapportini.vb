@@ -27,7 +27,6 @@ Public Class RiepilogoRapportini
         Dim strOperai As String
 
         dtbDati.Clear()
-        Me.grdRapportini.DataSource = dtbDati
         dtbDati.Columns.Add("id", Type.GetType("System.Int32"))
         dtbDati.Columns.Add("data", Type.GetType("System.DateTime"))
         dtbDati.Columns.Add("settimana", Type.GetType("System.Int32"))

@@ -57,7 +57,7 @@ Public Class formRapportino
 
         ' The picture is read from the img folder beside the executable. Image.FromFile throws if
         ' the file is missing, and this handler has no Try.
-        Me.pictureStatus.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\img\report.png")
+        Me.pictureStatus.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "img", "report.png"))
         Me.pictureStatus.BackColor = Color.Green
         Me.lblStatus.Text = "CREAZIONE REPORT COMPLETATA" + Chr(13) + Chr(10) + "STAMPA IN CORSO..."
         Me.lblStatus.BackColor = Color.Green
