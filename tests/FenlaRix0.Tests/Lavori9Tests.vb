@@ -36,12 +36,18 @@ Public Class Lavori9Tests
     End Sub
 
     ''' <summary>
-    ''' Sessione.AccediAlMenu on Giorno. The program's modules outlive a run in this process, so the
-    ''' workers listed by an earlier run are dropped first.
+    ''' From the base rows, runs the steps in the production menu of Giorno; the program must raise
+    ''' no error of its own. Its modules outlive a run in this process, so the workers listed by an
+    ''' earlier run are dropped first.
     ''' </summary>
-    Private Shared Sub Accedi(ByVal p As Programma)
-        ElencoCompletoOperai.Clear()
-        Sessione.AccediAlMenu(p, Giorno)
+    Private Shared Sub NelMenu(ByVal passi As Action(Of Programma))
+        Sessione.Base()
+        Using p As New Programma
+            ElencoCompletoOperai.Clear()
+            Sessione.AccediAlMenu(p, Giorno)
+            passi(p)
+            Assert.Empty(p.Errori)
+        End Using
     End Sub
 
     ''' <summary>
@@ -114,37 +120,34 @@ Public Class Lavori9Tests
     ''' </summary>
     <Fact>
     Public Sub ModificaDatiRapportino()
-        Sessione.Base()
-        Using p As New Programma
-            Accedi(p)
-            Rapportino(1, 1, 2)
-            Righe(1)
-            Rapportino(2, 1, 1)
-            TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (2, @p0, 51, '12', 2, 3, 85), (3, @p0, 51, '13', 2, 5, 85)", Giorno)
-            Rapportino(3, 1, 1, 2)
+        NelMenu(Sub(p)
+                    Rapportino(1, 1, 2)
+                    Righe(1)
+                    Rapportino(2, 1, 1)
+                    TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (2, @p0, 51, '12', 2, 3, 85), (3, @p0, 51, '13', 2, 5, 85)", Giorno)
+                    Rapportino(3, 1, 1, 2)
 
-            p.Esegui(Sub()
-                         Forms.frmMenuProduzione.cmdModifica.PerformClick()
-                         Dim elenco As DataTable = Tabella(Forms.RiepilogoRapportini, "grdRapportini")
-                         Assert.Equal({"RIPIENA 0|4|Bianchi Luca; ", "COLTIVAZIONE 0|8|Verdi Carlo; Neri Paolo; "},
-                                      elenco.Rows.Cast(Of DataRow).Select(Function(r) r("lavoro") & "|" & r("oreTot") & "|" & r("operai")))
-                         Forms.RiepilogoRapportini.grdRapportini.ClearSelection()
-                         Forms.RiepilogoRapportini.cmdAvanti.PerformClick()
-                     End Sub)
-            ApriDettagli(p, 0)
-            Modifica(Of lavoroOperai)(p, "cmdModificaPersonale", Function() Forms.frmOreOperai, Sub(s) s.cmbOre.SelectedItem = "6", "grdPersonale", "ore", "select ore from cdc_operai where rapportino = @p0")
-            Modifica(Of utilizzoPala)(p, "cmdModificaPale", Function() Forms.frmDatiPale, Sub(s) s.cmbOre.SelectedItem = 6.0, "grdPale", "ore", "select ore from estrazione where rapportino = @p0")
-            Modifica(Of utilizzoMacchina)(p, "cmdModificaMacchine", Function() Forms.datiMacchine, Sub(s) s.cmbOre.SelectedItem = 6.0, "grdMacchine", "ore", "select ore from utilizzo_macchine where rapportino = @p0")
-            Modifica(Of utilizzoEsplosivo)(p, "cmdModificaEsplosivo", Function() Forms.datiEsplosivo, Sub(s) s.cmbQuantita.SelectedIndex = 6, "grdEsplosivo", "qta", "select quantita from utilizzo_esplosivo where rapportino = @p0")
-            Modifica(Of utilizzoMateriale)(p, "cmdModificaMateriali", Function() Forms.datiMateriale, Sub(s) s.cmbQuantita.SelectedIndex = 6, "grdMateriali", "qta", "select quantita from utilizzo_materiale where rapportino = @p0")
-            Modifica(Of ripiena)(p, "cmdModificaMezzi", Function() Forms.DatiRipiena, Sub(s) s.cmbViaggi.SelectedIndex = 6, "grdMezzi", "viaggi", "select viaggi from ripiena where rapportino = @p0")
-            ApriDettagli(p, 1)
-            p.Esegui(Sub() Forms.DettagliRapportino.cmdModificaMezzi.PerformClick())
+                    p.Esegui(Sub()
+                                 Forms.frmMenuProduzione.cmdModifica.PerformClick()
+                                 Dim elenco As DataTable = Tabella(Forms.RiepilogoRapportini, "grdRapportini")
+                                 Assert.Equal({"RIPIENA 0|4|Bianchi Luca; ", "COLTIVAZIONE 0|8|Verdi Carlo; Neri Paolo; "},
+                                              elenco.Rows.Cast(Of DataRow).Select(Function(r) r("lavoro") & "|" & r("oreTot") & "|" & r("operai")))
+                                 Forms.RiepilogoRapportini.grdRapportini.ClearSelection()
+                                 Forms.RiepilogoRapportini.cmdAvanti.PerformClick()
+                             End Sub)
+                    ApriDettagli(p, 0)
+                    Modifica(Of lavoroOperai)(p, "cmdModificaPersonale", Function() Forms.frmOreOperai, Sub(s) s.cmbOre.SelectedItem = "6", "grdPersonale", "ore", "select ore from cdc_operai where rapportino = @p0")
+                    Modifica(Of utilizzoPala)(p, "cmdModificaPale", Function() Forms.frmDatiPale, Sub(s) s.cmbOre.SelectedItem = 6.0, "grdPale", "ore", "select ore from estrazione where rapportino = @p0")
+                    Modifica(Of utilizzoMacchina)(p, "cmdModificaMacchine", Function() Forms.datiMacchine, Sub(s) s.cmbOre.SelectedItem = 6.0, "grdMacchine", "ore", "select ore from utilizzo_macchine where rapportino = @p0")
+                    Modifica(Of utilizzoEsplosivo)(p, "cmdModificaEsplosivo", Function() Forms.datiEsplosivo, Sub(s) s.cmbQuantita.SelectedIndex = 6, "grdEsplosivo", "qta", "select quantita from utilizzo_esplosivo where rapportino = @p0")
+                    Modifica(Of utilizzoMateriale)(p, "cmdModificaMateriali", Function() Forms.datiMateriale, Sub(s) s.cmbQuantita.SelectedIndex = 6, "grdMateriali", "qta", "select quantita from utilizzo_materiale where rapportino = @p0")
+                    Modifica(Of ripiena)(p, "cmdModificaMezzi", Function() Forms.DatiRipiena, Sub(s) s.cmbViaggi.SelectedIndex = 6, "grdMezzi", "viaggi", "select viaggi from ripiena where rapportino = @p0")
+                    ApriDettagli(p, 1)
+                    p.Esegui(Sub() Forms.DettagliRapportino.cmdModificaMezzi.PerformClick())
 
-            Assert.Equal({"Impossibile proseguire|Selezionare un rapportino!",
-                          "Azione non consentita|Il tipo di lavoro non è ripiena, impossibile modificare i mezzi da ripiena!"}, p.Messaggi)
-            Assert.Empty(p.Errori)
-        End Using
+                    Assert.Equal({"Impossibile proseguire|Selezionare un rapportino!",
+                                  "Azione non consentita|Il tipo di lavoro non è ripiena, impossibile modificare i mezzi da ripiena!"}, p.Messaggi)
+                End Sub)
     End Sub
 
     ''' <summary>
@@ -152,27 +155,24 @@ Public Class Lavori9Tests
     ''' </summary>
     <Fact>
     Public Sub StampaRiepilogo()
-        Sessione.Base()
         SvuotaStampe()
-        Using p As New Programma
-            Accedi(p)
-            Rapportino(1, 1, 2)
-            Righe(1)
-            ApriDettagli(p, 0)
-            p.Esegui(Sub() Forms.DettagliRapportino.cmdStampaRiepilogo.PerformClick())
+        NelMenu(Sub(p)
+                    Rapportino(1, 1, 2)
+                    Righe(1)
+                    ApriDettagli(p, 0)
+                    p.Esegui(Sub() Forms.DettagliRapportino.cmdStampaRiepilogo.PerformClick())
 
-            Assert.Equal({"Riepilogo dati inseriti: 14/12/2026 - PRIMO TURNO - Rossi Mario", "",
-                          "Zona: Nord", "Cantiere: CANTIERE NORD", "Tipo cantiere: Sotto talco", "",
-                          "Riepilogo dati operai", "Operaio" & vbTab & "Ore" & vbTab & "dB", "Bianchi Luca" & vbTab & "4" & vbTab & "85", "", "",
-                          "Riepilogo dati pale", String.Join(vbTab, "Nome pala", "Ore", "T.B.", "T. Doc", "T. G.", "ST.", "ST. T."), String.Join(vbTab, "PALA 1", 2, 3, 5, 4, 1, 0), "", "",
-                          "Riepilogo dati macchine", "Nome macchina" & vbTab & "Ore", "Pompa CIFA" & vbTab & "2", "", "",
-                          "Riepilogo dati esplosivo", "Nome esplosivo" & vbTab & "Q.tà", "EMULSIONE" & vbTab & "5", "", "",
-                          "Riepilogo dati materiale", "Nome materiale" & vbTab & "Q.tà", "BULLONI" & vbTab & "7", "", "",
-                          "Riepilogo dati ripiena", String.Join(vbTab, "Mezzo", "Ore", "Viaggi", "MC/Viaggio"), String.Join(vbTab, "CAMION RIPIENA", 3, 4, 5)},
-                         Stampe.Single)
-            Assert.Empty(p.Messaggi)
-            Assert.Empty(p.Errori)
-        End Using
+                    Assert.Equal({"Riepilogo dati inseriti: 14/12/2026 - PRIMO TURNO - Rossi Mario", "",
+                                  "Zona: Nord", "Cantiere: CANTIERE NORD", "Tipo cantiere: Sotto talco", "",
+                                  "Riepilogo dati operai", "Operaio" & vbTab & "Ore" & vbTab & "dB", "Bianchi Luca" & vbTab & "4" & vbTab & "85", "", "",
+                                  "Riepilogo dati pale", String.Join(vbTab, "Nome pala", "Ore", "T.B.", "T. Doc", "T. G.", "ST.", "ST. T."), String.Join(vbTab, "PALA 1", 2, 3, 5, 4, 1, 0), "", "",
+                                  "Riepilogo dati macchine", "Nome macchina" & vbTab & "Ore", "Pompa CIFA" & vbTab & "2", "", "",
+                                  "Riepilogo dati esplosivo", "Nome esplosivo" & vbTab & "Q.tà", "EMULSIONE" & vbTab & "5", "", "",
+                                  "Riepilogo dati materiale", "Nome materiale" & vbTab & "Q.tà", "BULLONI" & vbTab & "7", "", "",
+                                  "Riepilogo dati ripiena", String.Join(vbTab, "Mezzo", "Ore", "Viaggi", "MC/Viaggio"), String.Join(vbTab, "CAMION RIPIENA", 3, 4, 5)},
+                                 Stampe.Single)
+                    Assert.Empty(p.Messaggi)
+                End Sub)
     End Sub
 
     ''' <summary>
@@ -182,46 +182,43 @@ Public Class Lavori9Tests
     ''' </summary>
     <Fact>
     Public Sub StampaRapportino()
-        Sessione.Base()
         SvuotaStampe()
         ' The folder of the program's copies, c:\PI_TEMP: under Mono (MONO_IOMAP=all) c:/PI_TEMP in the current folder.
         Directory.CreateDirectory("c:\PI_TEMP".Replace("\"c, Path.DirectorySeparatorChar))
-        Using p As New Programma
-            Accedi(p)
-            For Each r In {(1, 1, 1), (2, 3, 21), (3, 1, 2), (4, 1, 3)}
-                Rapportino(r.Item1, r.Item2, r.Item3)
-                Righe(r.Item1)
-            Next
-            TestDb.Esegui("update rapportino set metri_scavo = 12 where id = 4")
-            TestDb.Esegui("insert into attivita_rapportino (FK_Rapportino, DescrizioneAttivita, Generica) values (1, 'Abbattimento', 0)")
+        NelMenu(Sub(p)
+                    For Each r In {(1, 1, 1), (2, 3, 21), (3, 1, 2), (4, 1, 3)}
+                        Rapportino(r.Item1, r.Item2, r.Item3)
+                        Righe(r.Item1)
+                    Next
+                    TestDb.Esegui("update rapportino set metri_scavo = 12 where id = 4")
+                    TestDb.Esegui("insert into attivita_rapportino (FK_Rapportino, DescrizioneAttivita, Generica) values (1, 'Abbattimento', 0)")
 
-            p.Esegui(Sub() Forms.frmMenuProduzione.Button13.PerformClick())
-            p.Attendi(Function() Not Aperta(Of formRapportino)() AndAlso Aperta(Of frmMenuProduzione)(), 60)
+                    p.Esegui(Sub() Forms.frmMenuProduzione.Button13.PerformClick())
+                    p.Attendi(Function() Not Aperta(Of formRapportino)() AndAlso Aperta(Of frmMenuProduzione)(), 60)
 
-            Dim fogli As List(Of String()) = Stampe()
-            Dim data As String = FormatDateTime(Giorno, DateFormat.LongDate)
-            Dim attese = {(0, 1, 6, data), (0, 1, 14, "PRIMO TURNO"), (0, 4, 9, "BULLONI"), (0, 6, 2, "RIPIENA 0"), (0, 6, 3, "CANTIERE NORD"),
-                          (0, 6, 4, "11"), (0, 6, 5, "4"), (0, 6, 6, "CAMION RIPIENA"), (0, 6, 7, "3"), (0, 6, 8, "4"), (0, 7, 6, "Pompa CIFA"),
-                          (0, 7, 7, "2"), (0, 6, 9, "7"), (0, 70, 3, "20"),
-                          (1, 1, 5, data), (1, 1, 15, "PRIMO TURNO - "), (1, 4, 16, "BULLONI"), (1, 7, 2, "COLTIVAZIONE 0"), (1, 7, 3, "CANTIERE NORD"),
-                          (1, 7, 4, "11"), (1, 7, 5, "4"), (1, 7, 6, "PALA 1"), (1, 7, 7, "2"), (1, 7, 11, "3"), (1, 7, 12, "5"), (1, 7, 13, "4"),
-                          (1, 7, 14, "1"), (1, 7, 15, "0"), (1, 8, 6, "Pompa CIFA"), (1, 8, 7, "2"), (1, 7, 8, "EMULSIONE"), (1, 7, 10, "5"),
-                          (1, 7, 16, "7"), (1, 55, 2, "COLTIVAZIONE 2"), (1, 55, 11, "3"), (1, 55, 12, "5"), (1, 55, 13, "4"), (1, 61, 3, "224,00"), (1, 62, 3, "244,00"),
-                          (2, 1, 7, data), (2, 1, 16, "PRIMO TURNO"), (2, 4, 9, "BULLONI"), (2, 5, 1, "SCAVO RAMPA 0"), (2, 5, 2, "11"), (2, 5, 3, "4"),
-                          (2, 5, 4, "PALA 1"), (2, 5, 5, "2"), (2, 5, 6, "1"), (2, 6, 4, "Pompa CIFA"), (2, 6, 5, "2"), (2, 5, 7, "EMULSIONE"),
-                          (2, 5, 8, "5"), (2, 5, 9, "7"), (2, 38, 2, "12,00")}
-            Assert.Equal(attese.Select(Function(a) a.Item4), attese.Select(Function(a) Cella(fogli(a.Item1), a.Item2, a.Item3)))
-            ' The attendance rows come in no set order.
-            Dim documento As String() = fogli(3)
-            Assert.Equal({"10" & vbTab & "Rossi Mario", "11" & vbTab & "Bianchi Luca", "12" & vbTab & "Verdi Carlo", "13" & vbTab & "Neri Paolo"}.Select(Function(r) r & vbTab & "PRESENTE PRODUZIONE"),
-                         documento.Skip(2).Take(4).OrderBy(Function(r) r))
-            Assert.Equal({"PRESENZE - PRIMO TURNO - 14/12/2026", String.Join(vbTab, "Mat.", "Nominativo", "Stato presenza"), "", "",
-                          "REPORT ATTIVITA' - PRIMO TURNO - 14/12/2026", "", "Cantiere" & vbTab & "CANTIERE NORD", "Lavoro" & vbTab & "COLTIVAZIONE 0",
-                          "Dettaglio operai" & vbTab & "11 Bianchi Luca (4 ore)", "Attività" & vbTab & "Abbattimento"}, documento.Take(2).Concat(documento.Skip(6)))
-            Assert.Equal(4, fogli.Count)
-            Assert.Empty(p.Messaggi)
-            Assert.Empty(p.Errori)
-        End Using
+                    Dim fogli As List(Of String()) = Stampe()
+                    Dim data As String = FormatDateTime(Giorno, DateFormat.LongDate)
+                    Dim attese = {(0, 1, 6, data), (0, 1, 14, "PRIMO TURNO"), (0, 4, 9, "BULLONI"), (0, 6, 2, "RIPIENA 0"), (0, 6, 3, "CANTIERE NORD"),
+                                  (0, 6, 4, "11"), (0, 6, 5, "4"), (0, 6, 6, "CAMION RIPIENA"), (0, 6, 7, "3"), (0, 6, 8, "4"), (0, 7, 6, "Pompa CIFA"),
+                                  (0, 7, 7, "2"), (0, 6, 9, "7"), (0, 70, 3, "20"),
+                                  (1, 1, 5, data), (1, 1, 15, "PRIMO TURNO - "), (1, 4, 16, "BULLONI"), (1, 7, 2, "COLTIVAZIONE 0"), (1, 7, 3, "CANTIERE NORD"),
+                                  (1, 7, 4, "11"), (1, 7, 5, "4"), (1, 7, 6, "PALA 1"), (1, 7, 7, "2"), (1, 7, 11, "3"), (1, 7, 12, "5"), (1, 7, 13, "4"),
+                                  (1, 7, 14, "1"), (1, 7, 15, "0"), (1, 8, 6, "Pompa CIFA"), (1, 8, 7, "2"), (1, 7, 8, "EMULSIONE"), (1, 7, 10, "5"),
+                                  (1, 7, 16, "7"), (1, 55, 2, "COLTIVAZIONE 2"), (1, 55, 11, "3"), (1, 55, 12, "5"), (1, 55, 13, "4"), (1, 61, 3, "224,00"), (1, 62, 3, "244,00"),
+                                  (2, 1, 7, data), (2, 1, 16, "PRIMO TURNO"), (2, 4, 9, "BULLONI"), (2, 5, 1, "SCAVO RAMPA 0"), (2, 5, 2, "11"), (2, 5, 3, "4"),
+                                  (2, 5, 4, "PALA 1"), (2, 5, 5, "2"), (2, 5, 6, "1"), (2, 6, 4, "Pompa CIFA"), (2, 6, 5, "2"), (2, 5, 7, "EMULSIONE"),
+                                  (2, 5, 8, "5"), (2, 5, 9, "7"), (2, 38, 2, "12,00")}
+                    Assert.Equal(attese.Select(Function(a) a.Item4), attese.Select(Function(a) Cella(fogli(a.Item1), a.Item2, a.Item3)))
+                    ' The attendance rows come in no set order.
+                    Dim documento As String() = fogli(3)
+                    Assert.Equal({"10" & vbTab & "Rossi Mario", "11" & vbTab & "Bianchi Luca", "12" & vbTab & "Verdi Carlo", "13" & vbTab & "Neri Paolo"}.Select(Function(r) r & vbTab & "PRESENTE PRODUZIONE"),
+                                 documento.Skip(2).Take(4).OrderBy(Function(r) r))
+                    Assert.Equal({"PRESENZE - PRIMO TURNO - 14/12/2026", String.Join(vbTab, "Mat.", "Nominativo", "Stato presenza"), "", "",
+                                  "REPORT ATTIVITA' - PRIMO TURNO - 14/12/2026", "", "Cantiere" & vbTab & "CANTIERE NORD", "Lavoro" & vbTab & "COLTIVAZIONE 0",
+                                  "Dettaglio operai" & vbTab & "11 Bianchi Luca (4 ore)", "Attività" & vbTab & "Abbattimento"}, documento.Take(2).Concat(documento.Skip(6)))
+                    Assert.Equal(4, fogli.Count)
+                    Assert.Empty(p.Messaggi)
+                End Sub)
     End Sub
 
     ''' <summary>
@@ -230,43 +227,40 @@ Public Class Lavori9Tests
     ''' </summary>
     <Fact>
     Public Sub DettaglioAttivita()
-        Sessione.Base()
-        TestDb.Esegui("insert into GlossarioAttivitaCantieri (Nome, Attivo) values ('Disgaggio', 1), ('Vecchia voce', 0)")
-        Using p As New Programma
-            Accedi(p)
-            Rapportino(1, 1, 1)
-            TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (1, @p0, 51, '11', 1, 4, 85)", Giorno)
-            Rapportino(2, 2, 11)
-            Dim dettagli As Func(Of List(Of DettaglioAttività)) = Function() Schede(Of DettaglioAttività)(Forms.RiepilogoAttivita.mainPanel)
+        NelMenu(Sub(p)
+                    TestDb.Esegui("insert into GlossarioAttivitaCantieri (Nome, Attivo) values ('Disgaggio', 1), ('Vecchia voce', 0)")
+                    Rapportino(1, 1, 1)
+                    TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (1, @p0, 51, '11', 1, 4, 85)", Giorno)
+                    Rapportino(2, 2, 11)
+                    Dim dettagli As Func(Of List(Of DettaglioAttività)) = Function() Schede(Of DettaglioAttività)(Forms.RiepilogoAttivita.mainPanel)
 
-            p.Esegui(Sub()
-                         Forms.frmMenuProduzione.cmdAttivita.PerformClick()
-                         Assert.Equal({"CANTIERE NORD", "CANTIERE SUD", "CANTIERE GENERALE"}, dettagli().Select(Function(s) s.lblCantiere.Text))
-                         Assert.Equal({"Bianchi Luca (4 ore)"}, dettagli()(0).lstViewOperai.Items.Cast(Of String))
-                         dettagli()(0).txtAttivita.Text = "Abbattimento"
-                         dettagli()(2).BeginInvoke(New Action(Sub() dettagli()(2).cmdAggiungi.PerformClick()))
-                     End Sub)
-            p.Attendi(Function() Aperta(Of frmGlossarioAttivita)())
-            p.Esegui(Sub()
-                         Dim glossario = Application.OpenForms.OfType(Of frmGlossarioAttivita).Single
-                         Assert.Equal({"Disgaggio"}, glossario.ckLstAttivitaPredefinite.Items.Cast(Of String))
-                         glossario.ckLstAttivitaPredefinite.SetItemChecked(0, True)
-                         glossario.cmdAggiungi.PerformClick()
-                     End Sub)
-            p.Attendi(Function() Not Aperta(Of frmGlossarioAttivita)())
-            p.Esegui(Sub() Forms.RiepilogoAttivita.cmdInserisci.PerformClick())
+                    p.Esegui(Sub()
+                                 Forms.frmMenuProduzione.cmdAttivita.PerformClick()
+                                 Assert.Equal({"CANTIERE NORD", "CANTIERE SUD", "CANTIERE GENERALE"}, dettagli().Select(Function(s) s.lblCantiere.Text))
+                                 Assert.Equal({"Bianchi Luca (4 ore)"}, dettagli()(0).lstViewOperai.Items.Cast(Of String))
+                                 dettagli()(0).txtAttivita.Text = "Abbattimento"
+                                 dettagli()(2).BeginInvoke(New Action(Sub() dettagli()(2).cmdAggiungi.PerformClick()))
+                             End Sub)
+                    p.Attendi(Function() Aperta(Of frmGlossarioAttivita)())
+                    p.Esegui(Sub()
+                                 Dim glossario = Application.OpenForms.OfType(Of frmGlossarioAttivita).Single
+                                 Assert.Equal({"Disgaggio"}, glossario.ckLstAttivitaPredefinite.Items.Cast(Of String))
+                                 glossario.ckLstAttivitaPredefinite.SetItemChecked(0, True)
+                                 glossario.cmdAggiungi.PerformClick()
+                             End Sub)
+                    p.Attendi(Function() Not Aperta(Of frmGlossarioAttivita)())
+                    p.Esegui(Sub() Forms.RiepilogoAttivita.cmdInserisci.PerformClick())
 
-            Dim salvate As DataTable = TestDb.Leggi("select a.DescrizioneAttivita, a.Generica, c.nome from attivita_rapportino a join rapportino r on r.id = a.FK_Rapportino join cantiere c on c.id = r.cantiere order by a.Id")
-            Assert.Equal({"Abbattimento|False|CANTIERE NORD", "Disgaggio" & vbCrLf & "|True|CANTIERE GENERALE"},
-                         salvate.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1) & "|" & r(2)))
-            p.Esegui(Sub()
-                         Forms.frmMenuProduzione.cmdAttivita.PerformClick()
-                         Assert.Equal("Abbattimento", dettagli().First.txtAttivita.Text)
-                         Assert.Equal("Disgaggio" & vbCrLf, dettagli().Last.txtAttivita.Text)
-                     End Sub)
-            Assert.Empty(p.Messaggi)
-            Assert.Empty(p.Errori)
-        End Using
+                    Dim salvate As DataTable = TestDb.Leggi("select a.DescrizioneAttivita, a.Generica, c.nome from attivita_rapportino a join rapportino r on r.id = a.FK_Rapportino join cantiere c on c.id = r.cantiere order by a.Id")
+                    Assert.Equal({"Abbattimento|False|CANTIERE NORD", "Disgaggio" & vbCrLf & "|True|CANTIERE GENERALE"},
+                                 salvate.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1) & "|" & r(2)))
+                    p.Esegui(Sub()
+                                 Forms.frmMenuProduzione.cmdAttivita.PerformClick()
+                                 Assert.Equal("Abbattimento", dettagli().First.txtAttivita.Text)
+                                 Assert.Equal("Disgaggio" & vbCrLf, dettagli().Last.txtAttivita.Text)
+                             End Sub)
+                    Assert.Empty(p.Messaggi)
+                End Sub)
     End Sub
 
 End Class
