@@ -1,15 +1,13 @@
 #!/usr/bin/env bash
 # Starts the shift leader's program on this machine: PostgreSQL and the SQL Server stand-in with the
 # schema and the sample data (stubs/database.sh --sample), the folder c:\PI_TEMP that the daily
-# print-outs are copied into (MONO_IOMAP=all maps it to /PI_TEMP), then FenlaRix0.exe under Mono on
-# the desktop's display, or on a virtual Xvfb display when there is none.
+# print-outs are copied into (MONO_IOMAP=all maps it to c:/PI_TEMP in the current folder), then
+# FenlaRix0.exe under Mono on the desktop's display, or on a virtual Xvfb display when there is none.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-as_root() { if [ "$(id -u)" = 0 ]; then "$@"; else sudo "$@"; fi; }
-
 bash stubs/database.sh --sample
-[ -d /PI_TEMP ] || { as_root mkdir -p /PI_TEMP && as_root chmod 777 /PI_TEMP; }
 cd 004_FenlaRix0/src/bin/Debug/net48
+mkdir -p c:/PI_TEMP
 export LANG=it_IT.UTF-8 MONO_IOMAP=all
 if [ -n "${DISPLAY:-}" ]; then
   exec mono FenlaRix0.exe
