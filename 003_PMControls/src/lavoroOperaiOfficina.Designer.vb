@@ -142,7 +142,7 @@ Partial Class lavoroOperaiOfficina
         Me.cmbRumore.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbRumore.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbRumore.FormattingEnabled = True
-        Me.cmbRumore.Items.AddRange(New Object() {"60", "81.6", "84", "84.8", "85", "86", "89.1", "89", "5", "91", "91.3", "91.5", "91.6", "96.1", "98.1"})
+        Me.cmbRumore.Items.AddRange(New Object() {"60", "81.6", "84", "84.8", "85", "86", "89.1", "89.5", "91", "91.3", "91.5", "91.6", "96.1", "98.1"})
         Me.cmbRumore.Location = New System.Drawing.Point(176, 202)
         Me.cmbRumore.Margin = New System.Windows.Forms.Padding(50, 3, 20, 3)
         Me.cmbRumore.Name = "cmbRumore"

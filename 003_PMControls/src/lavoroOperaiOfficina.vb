@@ -179,7 +179,7 @@ Public Class lavoroOperaiOfficina
             idRecord = id
             lblMatricola.Text = sqlR("matricola")
             lblNominativo.Text = sqlR("cognome") & " " & sqlR("nome")
-            nudOre.Value = ConvertiAPunto(sqlR("ore"))
+            nudOre.Value = ConvertiAVirgola(sqlR("ore"))
             cmbRumore.SelectedItem = ConvertiAPunto(sqlR("db"))
             sqlR.Close()
             db.ChiudiConnessione()
@@ -272,6 +272,7 @@ Public Class lavoroOperaiOfficina
             Return idRecord
         Catch ex As Exception
             log.LogErrore("lavoroOperai", "InserimentoDati", "Errore esecuzione sql")
+            Return -1
         End Try
     End Function
 
@@ -337,7 +338,7 @@ Public Class lavoroOperaiOfficina
         If MsgBox("Eliminare i dati selezionati?", MsgBoxStyle.YesNo, "Conferma eliminazione") = MsgBoxResult.No Then
             Exit Sub
         End If
-        sql = "delete from ore_operai_officina where id = " & idRecord
+        sql = "delete from " & If(controlloOfficina, "ore_operai_officina", "cdc_operai") & " where id = " & idRecord
         Try
             db.EseguiSql(sql)
             ' Totals are recomputed after the delete, so presenza reflects the remaining rows. The
