@@ -112,7 +112,7 @@ Public Class frmPresenze
             'rimuove gli operai non più selezionati
             For Each scheda As TabPage In Me.TabellaPresenze.TabPages
                 Dim schedaControlli As TableLayoutPanel = scheda.Controls(0)
-                For Each controllo As PMControls.StatoPresenza In schedaControlli.Controls
+                For Each controllo As PMControls.StatoPresenza In New ArrayList(schedaControlli.Controls)
                     Dim okEsistente As Boolean = False
                     For Each g As operaio In .ElencoOperaiTurno.Values
                         If g.getMatricola = controllo.GetMatricola Then okEsistente = True
