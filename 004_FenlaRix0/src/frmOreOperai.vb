@@ -123,6 +123,7 @@ Public Class frmOreOperai
     End Sub
     Private Sub EliminaControllo(ByVal sender As PMControls.lavoroOperai, ByVal matricola As String)
         grdOperai.Controls.Remove(sender)
+        numeroControlli -= 1
         ' Taking the worker off the added list lets the refresh offer them again.
         datiInseriti.Remove(matricola)
         RefreshOperai()
