@@ -15,7 +15,7 @@ Public Class DatiScavoRampe
 
     Private Sub cmdIndietro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdIndietro.Click
         datiMateriale.Show()
-        datiMacchine.WindowState = FormWindowState.Maximized
+        datiMateriale.WindowState = FormWindowState.Maximized
         Me.Close()
     End Sub
 
