@@ -240,6 +240,7 @@ Public Class RiepilogoParziale
         ' DatiRipiena is closed only for these two job types. Both comparisons are always
         ' evaluated because Or does not short-circuit.
         If mdlVariabili.tipoLavoro = "RIPIENA" Or mdlVariabili.tipoLavoro = "BATTUTI" Then DatiRipiena.Close()
+        If mdlVariabili.tipoLavoro = "SCAVO" Then DatiScavoRampe.Close()
     End Sub
 
     Private Sub RiepilogoParziale_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
