@@ -194,6 +194,7 @@ Public Class DatiLavoro
     Private Sub DatiLavoro_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The header shows the shift supervisor, the shift name and the short date of the report.
         lblDatiUtente.Text = NominativoCapoturno & " - " & nomeTurno & " - " & FormatDateTime(DataInserimento, DateFormat.ShortDate)
+        idRapportino = -1 ' no report until CONFERMA, so ANNULLA INSERIMENTO before it deletes nothing
     End Sub
 
     Private Sub cmdSottoTalco_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSottoTalco.Click
