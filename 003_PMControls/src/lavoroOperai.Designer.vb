@@ -141,7 +141,7 @@ Partial Class lavoroOperai
         Me.cmbOre.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbOre.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbOre.FormattingEnabled = True
-        Me.cmbOre.Items.AddRange(New Object() {"0.5", "1", "1.5", "2", "2.5", "3", "3.5", "4", "4.5", "5", "5.5", "6", "5.5", "7", "7.5", "8"})
+        Me.cmbOre.Items.AddRange(New Object() {"0.5", "1", "1.5", "2", "2.5", "3", "3.5", "4", "4.5", "5", "5.5", "6", "6.5", "7", "7.5", "8"})
         Me.cmbOre.Location = New System.Drawing.Point(176, 154)
         Me.cmbOre.Margin = New System.Windows.Forms.Padding(50, 3, 20, 3)
         Me.cmbOre.Name = "cmbOre"
@@ -154,7 +154,7 @@ Partial Class lavoroOperai
         Me.cmbRumore.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbRumore.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbRumore.FormattingEnabled = True
-        Me.cmbRumore.Items.AddRange(New Object() {"60", "81.6", "84", "84.8", "85", "86", "89.1", "89", "5", "91", "91.3", "91.5", "91.6", "96.1", "98.1"})
+        Me.cmbRumore.Items.AddRange(New Object() {"60", "81.6", "84", "84.8", "85", "86", "89.1", "89.5", "91", "91.3", "91.5", "91.6", "96.1", "98.1"})
         Me.cmbRumore.Location = New System.Drawing.Point(176, 202)
         Me.cmbRumore.Margin = New System.Windows.Forms.Padding(50, 3, 20, 3)
         Me.cmbRumore.Name = "cmbRumore"
