@@ -254,6 +254,7 @@ Public Class lavoroOperai
             Return idRecord
         Catch ex As Exception
             log.LogErrore("lavoroOperai", "InserimentoDati", "Errore esecuzione sql")
+            Return -1
         End Try
     End Function
 
