@@ -231,8 +231,8 @@ Public Class utilizzoPala
         sql += ", doc = " + mdlFunzioni.ConvertiAPunto(cmbDoc.Text) + "." + cmbDecimaliDoc.Text
         sql += ", sterile = " + mdlFunzioni.ConvertiAPunto(cmbSterile.Text) + "." + cmbDecimaliSterile.Text
         sql += ", sterile_talcoso = " + mdlFunzioni.ConvertiAPunto(cmbSterileTalcoso.Text) + "." + cmbDecimaliSterileTalcoso.Text
-        ' An update writes the bucket tonnage passed to the constructor. An insert writes the
-        ' tonnage read from the machine table.
+        ' An update writes the bucket tonnage passed to the constructor or kept by the insert. An
+        ' insert writes the tonnage read from the machine table.
         sql += ", tonnellateBenna = " + mdlFunzioni.ConvertiAPunto(tonsBenna.ToString())
         sql += ", coefficiente = " + mdlFunzioni.ConvertiAPunto(coefficienteGrigio.ToString())
         sql += " where id = " + idRecord.ToString()
@@ -278,6 +278,7 @@ Public Class utilizzoPala
         sql += ", " + mdlFunzioni.ConvertiAPunto(cmbSterile.Text) + "." + cmbDecimaliSterile.Text
         sql += ", " + mdlFunzioni.ConvertiAPunto(cmbSterileTalcoso.Text) + "." + cmbDecimaliSterileTalcoso.Text
         sql += ", " + mdlFunzioni.ConvertiAPunto(pala.tonnellate.ToString())
+        tonsBenna = pala.tonnellate
         sql += ", " + mdlFunzioni.ConvertiAPunto(coefficienteGrigio.ToString())
         sql += ")"
         Try
