@@ -10,6 +10,9 @@ public class GruppiFunzionaliViewTests
 
     public GruppiFunzionaliViewTests()
     {
+        // Mono opens the X display when WinForms first starts; done after the database work (EF, SqlClient,
+        // System.Web), that sometimes fails with "Could not open display", so WinForms starts first.
+        Application.DoEvents();
         Db.Prepara();
     }
 

@@ -54,6 +54,14 @@ Public Module TestDb
     End Function
 
     ''' <summary>
+    ''' The rows of a query, each as its values joined by "|" (numbers and dates written invariantly).
+    ''' </summary>
+    Public Function Righe(ByVal sql As String, ParamArray valori() As Object) As String()
+        Return Leggi(sql, valori).Rows.Cast(Of DataRow).Select(
+            Function(r) String.Join("|", r.ItemArray.Select(Function(v) Convert.ToString(v, Globalization.CultureInfo.InvariantCulture)))).ToArray
+    End Function
+
+    ''' <summary>
     ''' Deletes every row of the tables, in the order given (children before their parents).
     ''' </summary>
     Public Sub Svuota(ParamArray tabelle() As String)

@@ -10,26 +10,11 @@ Public Class Lavori10Tests
     Private Shared ReadOnly Lunedi As New Date(2026, 12, 14)
 
     ''' <summary>
-    ''' A run of the program starts with the workers' table empty, as in a process of its own; runs
-    ''' of this test process share the module that holds it.
-    ''' </summary>
-    Public Sub New()
-        mdlVariabili.ElencoCompletoOperai.Clear()
-    End Sub
-
-    ''' <summary>
     ''' Removes the rows that would keep a test starting without Sessione.Base from emptying operaio.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         TestDb.Svuota("indennita_assegnate", "anomalie_presenze_operai")
     End Sub
-
-    ''' <summary>
-    ''' The rows of a query, each as its values joined by "|".
-    ''' </summary>
-    Private Shared Function Righe(ByVal sql As String, ParamArray valori() As Object) As String()
-        Return TestDb.Leggi(sql, valori).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
-    End Function
 
     ''' <summary>
     ''' The program on the base rows, logged in on the day, with the menu of the communications to
@@ -72,8 +57,8 @@ Public Class Lavori10Tests
                      End Sub)
             Assert.Equal({"Dati incompleti|Selezionare almeno un'indennità da assegnare!",
                           "Dati incompleti|Selezionare l'operaio a cui assegnare l'indennità!"}, p.Messaggi)
-            Assert.Equal({"1|11|1|14/12/2026 00:00:00|galleria", "2|11|1|14/12/2026 00:00:00|galleria"},
-                         Righe("select id_indennita, matricola_operaio, numero, data, note from indennita_assegnate where matricola_capoturno = '10' order by id_indennita"))
+            Assert.Equal({"1|11|1|12/14/2026 00:00:00|galleria", "2|11|1|12/14/2026 00:00:00|galleria"},
+                         TestDb.Righe("select id_indennita, matricola_operaio, numero, data, note from indennita_assegnate where matricola_capoturno = '10' order by id_indennita"))
 
             p.Messaggi.Clear()
             p.Risposte.Enqueue(DialogResult.OK)
@@ -89,7 +74,7 @@ Public Class Lavori10Tests
                          Assert.Equal({"NOTTURNA"}, Colonna(grd, "Indennità"))
                      End Sub)
             Assert.Equal({"Attenzione|Selezionare una riga dalla tabella!", "Conferma|Eliminare l'indennità selezionata?"}, p.Messaggi)
-            Assert.Equal({"1|10", "1|99"}, Righe("select id_indennita, matricola_capoturno from indennita_assegnate order by matricola_capoturno"))
+            Assert.Equal({"1|10", "1|99"}, TestDb.Righe("select id_indennita, matricola_capoturno from indennita_assegnate order by matricola_capoturno"))
 
             p.Esegui(Sub() Forms.frmRiepilogoIndennita.BeginInvoke(Sub() Forms.frmRiepilogoIndennita.Button1.PerformClick()))
             p.Attendi(Function() Aperta(Of PrintPreviewDialog)())
@@ -115,8 +100,8 @@ Public Class Lavori10Tests
                          f.txtNote.Text = "visita"
                          f.cmdInserisci.PerformClick()
                      End Sub)
-            Assert.Equal({"12|14/12/2026 00:00:00|Ritardo||14", "11|14/12/2026 00:00:00|Permesso|visita|10"},
-                         Righe("select Matricola, Data, TipoVariazione, Note, MatricolaCapoturno from anomalie_presenze_operai order by Id"))
+            Assert.Equal({"12|12/14/2026 00:00:00|Ritardo||14", "11|12/14/2026 00:00:00|Permesso|visita|10"},
+                         TestDb.Righe("select Matricola, Data, TipoVariazione, Note, MatricolaCapoturno from anomalie_presenze_operai order by Id"))
 
             p.Risposte.Enqueue(DialogResult.Yes)
             p.Esegui(Sub()
@@ -128,7 +113,7 @@ Public Class Lavori10Tests
                          Assert.Equal({"Verdi Carlo"}, Colonna(grd, "Operaio"))
                      End Sub)
             Assert.Equal({"Conferma|Eliminare la riga selezionata?", "Attenzione|Non è possibile eliminare dati inseriti da un altro capoturno"}, p.Messaggi)
-            Assert.Equal({"12|14"}, Righe("select Matricola, MatricolaCapoturno from anomalie_presenze_operai"))
+            Assert.Equal({"12|14"}, TestDb.Righe("select Matricola, MatricolaCapoturno from anomalie_presenze_operai"))
             Assert.Empty(p.Errori)
         End Using
     End Sub
@@ -165,7 +150,7 @@ Public Class Lavori10Tests
                      End Sub)
             Assert.Equal({"Presenze sabato|Inserimento avvenuto correttamente"}, p.Messaggi)
             Assert.Equal({"11|51|0|1|8|True|True|False", "14|51|0|1|8|True|True|False", "14|51|0|2|8|True|False|True"},
-                         Righe("select matricola, settimana, stato, turno, ore_tot, sabato, primo_turno_sabato, secondo_turno_sabato from presenza " &
+                         TestDb.Righe("select matricola, settimana, stato, turno, ore_tot, sabato, primo_turno_sabato, secondo_turno_sabato from presenza " &
                                "where data = @p0 and (primo_turno_sabato = 1 or secondo_turno_sabato = 1) order by matricola, turno", sabato))
             Assert.True(p.Leggi(Function() Aperta(Of frmMenuInserimentiPersonale)()))
         End Using
@@ -205,8 +190,8 @@ Public Class Lavori10Tests
             Assert.Equal({"Dati incompleti|Selezionare il livello!", "Dati incompleti|Selezionare il cantiere!", "Dati incompleti|Inserire nome / descrizione!",
                           "Dati incompleti|Inserire i metri!", "Dati incompleti|Inserire il numero di turni che hanno lavorato al sondaggio!",
                           "Conferma|Inserimento avvenuto correttamente"}, p.Messaggi)
-            Assert.Equal({"2|S1|10/12/2026 00:00:00|16/12/2026 00:00:00|12,5|3"},
-                         Righe("select cantiere, nome, inizio_foro, fine_foro, metri, turni from sondaggi where nome = 'S1'"))
+            Assert.Equal({"2|S1|12/10/2026 00:00:00|12/16/2026 00:00:00|12.5|3"},
+                         TestDb.Righe("select cantiere, nome, inizio_foro, fine_foro, metri, turni from sondaggi where nome = 'S1'"))
 
             p.Messaggi.Clear()
             p.Risposte.Enqueue(DialogResult.Yes)
@@ -219,7 +204,7 @@ Public Class Lavori10Tests
                          Assert.Empty(Colonna(grd, "nome"))
                      End Sub)
             Assert.Equal({"Conferma|Eliminare la riga selezionata?"}, p.Messaggi)
-            Assert.Equal({"VECCHIO"}, Righe("select nome from sondaggi"))
+            Assert.Equal({"VECCHIO"}, TestDb.Righe("select nome from sondaggi"))
             Assert.Empty(p.Errori)
         End Using
     End Sub

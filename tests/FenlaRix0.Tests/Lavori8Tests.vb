@@ -20,20 +20,20 @@ Public Class Lavori8Tests
         Sessione.Base()
         Dim sabato As New Date(2026, 12, 19)
         TestDb.Esegui("insert into BloccoInserimento (giorno, turno, capoturno) values (@p0, 1, '14')", sabato)
-        Using p = Avvia()
+        Using p As New Programma
             Accedi(p, "", -1, sabato)
             Accedi(p, "sbagliata", 0, sabato)
             Accedi(p, "pw", 0, sabato)
             Assert.Equal({"Dati incompleti|Inserire la password", "Dati incompleti|Selezionare il turno", "Accesso non consentito|Password errata",
                           "Inserimento bloccato|L'inserimento per il turno selezionato e il giorno selezionato è già stato effettuato da Gialli Ugo"}, p.Messaggi)
-            Assert.Empty(Righe("select id from presenza"))
+            Assert.Empty(TestDb.Righe("select id from presenza"))
 
             Accedi(p, "pw", 1, sabato)
             p.Attendi(Function() Aperta(Of frmSelezioneOperai)())
             Assert.False(p.Leggi(Function() Aperta(Of frmAccesso)()))
-            Assert.Equal({"1|14", "2|10"}, Righe("select turno, capoturno from BloccoInserimento order by turno"))
-            Assert.Equal({"2"}, Righe("select turno from operaio where matricola = '10'"))
-            Assert.Equal({"10|0|2|8|True"}, Righe("select matricola, stato, turno, ore_tot, sabato from presenza"))
+            Assert.Equal({"1|14", "2|10"}, TestDb.Righe("select turno, capoturno from BloccoInserimento order by turno"))
+            Assert.Equal({"2"}, TestDb.Righe("select turno from operaio where matricola = '10'"))
+            Assert.Equal({"10|0|2|8|True"}, TestDb.Righe("select matricola, stato, turno, ore_tot, sabato from presenza"))
             Assert.Empty(p.Errori)
         End Using
     End Sub
@@ -46,7 +46,7 @@ Public Class Lavori8Tests
     Public Sub ComposizioneDelTurnoAggiornaIlTurnoDegliOperai()
         Sessione.Base()
         TestDb.Esegui("insert into presenza (id, data, settimana, matricola, stato, turno, ore_tot, sabato) values (1, @p0, 51, '12', 0, 1, 0, 0)", Lunedi)
-        Using p = Avvia()
+        Using p As New Programma
             Accedi(p, "pw", 0, Lunedi)
             p.Attendi(Function() Aperta(Of frmSelezioneOperai)())
             p.Esegui(Sub()
@@ -57,7 +57,7 @@ Public Class Lavori8Tests
                      End Sub)
             Premi(Of frmPresenze)(p, Function() Forms.frmSelezioneOperai.cmdContinua)
 
-            Assert.Equal({"10|1", "11|1", "12|1", "13|0", "14|1"}, Righe("select matricola, turno from operaio order by matricola"))
+            Assert.Equal({"10|1", "11|1", "12|1", "13|0", "14|1"}, TestDb.Righe("select matricola, turno from operaio order by matricola"))
             Assert.Equal({"10", "11", "12", "14"}, p.Leggi(Function() Presenti()))
             Assert.Empty(p.Errori)
         End Using
@@ -70,7 +70,7 @@ Public Class Lavori8Tests
     <Fact>
     Public Sub PresenzeScriveLoStatoDiOgniOperaio()
         Sessione.Base()
-        Using p = Avvia()
+        Using p As New Programma
             Accedi(p, "pw", 0, Lunedi)
             p.Attendi(Function() Aperta(Of frmSelezioneOperai)())
             Premi(Of frmPresenze)(p, Function() Forms.frmSelezioneOperai.cmdContinua)
@@ -90,11 +90,11 @@ Public Class Lavori8Tests
             p.Esegui(Sub() Forms.frmPresenze.cmdAvanti.PerformClick())
             Assert.Single(p.Messaggi)
             Assert.EndsWith("|Dettagli non specificati per " & p.Leggi(Function() scheda.GetNominativo), p.Messaggi(0))
-            Assert.Equal({"10"}, Righe("select matricola from presenza"))
+            Assert.Equal({"10"}, TestDb.Righe("select matricola from presenza"))
 
             p.Esegui(Sub() scheda.cmbStato.SelectedIndex = 2)
             Premi(Of frmMenuProduzione)(p, Function() Forms.frmPresenze.cmdAvanti)
-            Assert.Equal({"10|0|1|8", resta & "|3|1|0"}, Righe("select matricola, stato, turno, ore_tot from presenza order by matricola"))
+            Assert.Equal({"10|0|1|8", resta & "|3|1|0"}, TestDb.Righe("select matricola, stato, turno, ore_tot from presenza order by matricola"))
             Assert.Empty(p.Errori)
         End Using
     End Sub
@@ -106,7 +106,7 @@ Public Class Lavori8Tests
     <Fact>
     Public Sub MenuAvvisaDegliOperaiConMenoDiOttoOre()
         Sessione.Base()
-        Using p = Avvia()
+        Using p As New Programma
             AccediAlMenu(p, Lunedi)
             p.Attendi(Function() Forms.frmMenuProduzione.lblOreIncomplete.Visible)
             TestDb.Esegui("update presenza set ore_tot = 8 where matricola = '11'")
@@ -130,7 +130,7 @@ Public Class Lavori8Tests
     <Fact>
     Public Sub RapportinoDiProduzione()
         Sessione.Base()
-        Using p = Avvia()
+        Using p As New Programma
             AccediAlMenu(p, Lunedi)
             NuovoRapportino(p, Function(m) m.cmdProduzione)
             p.Esegui(Sub()
@@ -176,13 +176,13 @@ Public Class Lavori8Tests
                      End Sub)
             Premi(Of frmMenuProduzione)(p, Function() Forms.RiepilogoParziale.cmdAvanti)
 
-            Assert.Equal({"1|1|10|1|1|80|14.5|True|False|True"}, Righe("select id, turno, capoturno, cantiere, lavoro, coefficiente, ore_tot, sotto_talco, sotto_cemento, conteggia_sterile from rapportino"))
-            Assert.Equal({"11|8|60|8", "12|6.5|89.5|6.5"}, Righe("select c.matricola, c.ore, c.db, p.ore_tot from cdc_operai c, presenza p where p.matricola = c.matricola order by c.matricola"))
-            Assert.Equal({"1|8|10|5|2|10|80", "2|4|5|0|0|8|80"}, Righe("select pala, ore, bianco, grigio, doc, tonnellateBenna, coefficiente from estrazione order by pala"))
-            Assert.Equal({"200|0"}, Righe("select prod_nord, prod_sud from trasportato"))
-            Assert.Equal({"20|3|DISGAGGIO"}, Righe("select u.macchina, u.ore, a.Descrizione from utilizzo_macchine u, AttivitaMacchine a where a.Id = u.FK_Attivita"))
-            Assert.Equal({"1|12.5"}, Righe("select esplosivo, quantita from utilizzo_esplosivo"))
-            Assert.Equal({"1|20"}, Righe("select materiale, quantita from utilizzo_materiale"))
+            Assert.Equal({"1|1|10|1|1|80|14.5|True|False|True"}, TestDb.Righe("select id, turno, capoturno, cantiere, lavoro, coefficiente, ore_tot, sotto_talco, sotto_cemento, conteggia_sterile from rapportino"))
+            Assert.Equal({"11|8|60|8", "12|6.5|89.5|6.5"}, TestDb.Righe("select c.matricola, c.ore, c.db, p.ore_tot from cdc_operai c, presenza p where p.matricola = c.matricola order by c.matricola"))
+            Assert.Equal({"1|8|10|5|2|10|80", "2|4|5|0|0|8|80"}, TestDb.Righe("select pala, ore, bianco, grigio, doc, tonnellateBenna, coefficiente from estrazione order by pala"))
+            Assert.Equal({"200|0"}, TestDb.Righe("select prod_nord, prod_sud from trasportato"))
+            Assert.Equal({"20|3|DISGAGGIO"}, TestDb.Righe("select u.macchina, u.ore, a.Descrizione from utilizzo_macchine u, AttivitaMacchine a where a.Id = u.FK_Attivita"))
+            Assert.Equal({"1|12.5"}, TestDb.Righe("select esplosivo, quantita from utilizzo_esplosivo"))
+            Assert.Equal({"1|20"}, TestDb.Righe("select materiale, quantita from utilizzo_materiale"))
             Assert.Single(p.Messaggi)
             Assert.Empty(p.Errori)
         End Using
@@ -197,7 +197,7 @@ Public Class Lavori8Tests
         Sessione.Base()
         TestDb.Esegui("insert into operaio (matricola, cognome, nome, nota, capoturno, turno, attivo, visibile_capiturno) values " &
                       "('15', 'Rosa', 'Ada', '', 0, 1, 1, 1), ('16', 'Viola', 'Eva', '', 0, 1, 1, 1), ('17', 'Grigi', 'Ivo', '', 0, 1, 1, 1)")
-        Using p = Avvia()
+        Using p As New Programma
             AccediAlMenu(p, Lunedi)
             NuovoRapportino(p, Function(m) m.cmdProduzione)
             p.Risposte.Enqueue(DialogResult.Yes)
@@ -227,7 +227,7 @@ Public Class Lavori8Tests
     <Fact>
     Public Sub RapportinoDiRipienaConImpianto()
         Sessione.Base()
-        Using p = Avvia()
+        Using p As New Programma
             AccediAlMenu(p, Lunedi)
             NuovoRapportino(p, Function(m) m.cmdRipiena)
             Avanti(p, Function() Forms.frmOreOperai, Function() Forms.frmDatiPale, Function() Forms.datiMacchine, Function() Forms.datiEsplosivo, Function() Forms.datiMateriale)
@@ -240,9 +240,9 @@ Public Class Lavori8Tests
             p.Attendi(Function() Aperta(Of RiepilogoParziale)())
 
             ' 3 cycles of 8 m³: the work's 300 of cement and 1.5 of fluidifier a m³, the sand's own 50.
-            Assert.Equal({"2|7200", "3|36", "4|1200"}, Righe("select materiale, quantita from utilizzo_materiale order by materiale"))
-            Assert.Equal({"24|2"}, Righe("select macchina, ore from utilizzo_macchine"))
-            Assert.Equal({"38|2|3"}, Righe("select mezzo, ore, viaggi from ripiena"))
+            Assert.Equal({"2|7200", "3|36", "4|1200"}, TestDb.Righe("select materiale, quantita from utilizzo_materiale order by materiale"))
+            Assert.Equal({"24|2"}, TestDb.Righe("select macchina, ore from utilizzo_macchine"))
+            Assert.Equal({"38|2|3"}, TestDb.Righe("select mezzo, ore, viaggi from ripiena"))
             p.Esegui(Sub()
                          Assert.Equal({"IMPIANTO RIPIENA|2|3"}, Griglia(Forms.RiepilogoParziale.grdRipiena))
                          Assert.Equal({"Pompa CIFA|2"}, Griglia(Forms.RiepilogoParziale.grdMacchine))
@@ -261,7 +261,7 @@ Public Class Lavori8Tests
     <Fact>
     Public Sub RapportiniDiScavoRampe()
         Sessione.Base()
-        Using p = Avvia()
+        Using p As New Programma
             AccediAlMenu(p, Lunedi)
             For Each metri As Decimal In {12.5D, 7D}
                 NuovoRapportino(p, Function(m) m.cmdScavo)
@@ -277,7 +277,7 @@ Public Class Lavori8Tests
                 Assert.Equal(metri.ToString("0.00") & " metri", p.Leggi(Function() Forms.RiepilogoParziale.lblMetriRampe.Text))
                 Premi(Of frmMenuProduzione)(p, Function() Forms.RiepilogoParziale.cmdAvanti)
             Next
-            Assert.Equal({"1|12.50|False", "2|7.00|False"}, Righe("select id, metri_scavo, conteggia_sterile from rapportino order by id"))
+            Assert.Equal({"1|12.50|False", "2|7.00|False"}, TestDb.Righe("select id, metri_scavo, conteggia_sterile from rapportino order by id"))
             Assert.Empty(p.Messaggi)
             Assert.Empty(p.Errori)
         End Using
@@ -294,7 +294,7 @@ Public Class Lavori8Tests
         TestDb.Esegui("insert into rapportino (id, data, settimana, turno, capoturno, cantiere, lavoro, coefficiente, ore_tot, dettaglio_turno, sabato, conteggia_sterile) " &
                       "values (1, @p0, 51, 1, '10', 1, 1, 80, 6.5, '', 0, 1)", Lunedi)
         TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (1, @p0, 51, '11', 1, 6.5, 89.5)", Lunedi)
-        Using p = Avvia()
+        Using p As New Programma
             AccediAlMenu(p, Lunedi)
             Premi(Of RiepilogoRapportini)(p, Function() Forms.frmMenuProduzione.cmdModifica)
             p.Esegui(Sub() Forms.RiepilogoRapportini.grdRapportini.Rows(0).Selected = True)
@@ -311,29 +311,19 @@ Public Class Lavori8Tests
             Avanti(p, Function() Forms.frmOreOperai)
             p.Esegui(Sub() Aggiungi(Of utilizzoPala)(Forms.frmDatiPale.cmdAggiungi, Forms.frmDatiPale.tabPale, "cmbPala", 0, "cmbOre", 2))
             Avanti(p, Function() Forms.frmDatiPale)
-            Assert.Equal({"1", "2"}, Righe("select id from rapportino order by id"))
+            Assert.Equal({"1", "2"}, TestDb.Righe("select id from rapportino order by id"))
             Premi(Of frmDatiPale)(p, Function() Forms.datiMacchine.cmdIndietro)
             Premi(Of frmOreOperai)(p, Function() Forms.frmDatiPale.cmdOreOperai)
             Premi(Of DatiLavoro)(p, Function() Forms.frmOreOperai.cmdIndietro)
             Premi(Of frmMenuProduzione)(p, Function() Forms.DatiLavoro.cmdAnnulla)
 
-            Assert.Equal({"1"}, Righe("select id from rapportino"))
-            Assert.Equal({"1|11|6.5|89.5"}, Righe("select rapportino, matricola, ore, db from cdc_operai"))
-            Assert.Empty(Righe("select id from estrazione"))
+            Assert.Equal({"1"}, TestDb.Righe("select id from rapportino"))
+            Assert.Equal({"1|11|6.5|89.5"}, TestDb.Righe("select rapportino, matricola, ore, db from cdc_operai"))
+            Assert.Empty(TestDb.Righe("select id from estrazione"))
             Assert.Empty(p.Messaggi)
             Assert.Empty(p.Errori)
         End Using
     End Sub
-
-    ''' <summary>
-    ''' Starts the program as a new process finds it: the worker lists that its module keeps from
-    ''' an earlier run in this test process are emptied first.
-    ''' </summary>
-    Private Shared Function Avvia() As Programma
-        ElencoCompletoOperai.Clear()
-        ElencoOperaiTurno.Clear()
-        Return New Programma
-    End Function
 
     Private Shared Sub Accedi(ByVal p As Programma, ByVal password As String, ByVal turno As Integer, ByVal giorno As Date)
         p.Esegui(Sub()
@@ -428,13 +418,6 @@ Public Class Lavori8Tests
     ''' </summary>
     Private Shared Function Presenti() As String()
         Return Schede(Of StatoPresenza)(Forms.frmPresenze.TabellaPresenze).Select(Function(s) s.GetMatricola).OrderBy(Function(m) m).ToArray
-    End Function
-
-    ''' <summary>
-    ''' The rows of a query, each as its values joined by "|", numbers with a point.
-    ''' </summary>
-    Private Shared Function Righe(ByVal sql As String, ParamArray valori() As Object) As String()
-        Return TestDb.Leggi(sql, valori).Rows.Cast(Of DataRow).Select(Function(r) Unisci(r.ItemArray)).ToArray
     End Function
 
     Private Shared Function Griglia(ByVal dati As DataGridView) As String()

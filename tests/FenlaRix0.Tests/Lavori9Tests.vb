@@ -37,13 +37,11 @@ Public Class Lavori9Tests
 
     ''' <summary>
     ''' From the base rows, runs the steps in the production menu of Giorno; the program must raise
-    ''' no error of its own. Its modules outlive a run in this process, so the workers listed by an
-    ''' earlier run are dropped first.
+    ''' no error of its own.
     ''' </summary>
     Private Shared Sub NelMenu(ByVal passi As Action(Of Programma))
         Sessione.Base()
         Using p As New Programma
-            ElencoCompletoOperai.Clear()
             Sessione.AccediAlMenu(p, Giorno)
             passi(p)
             Assert.Empty(p.Errori)

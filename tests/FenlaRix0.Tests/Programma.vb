@@ -20,6 +20,10 @@ Public NotInheritable Class Programma
 
     Public Sub New()
         TestDb.Configura()
+        ' The program's module outlives a run in this test process: its worker lists start empty, as
+        ' in a process of its own.
+        ElencoCompletoOperai.Clear()
+        ElencoOperaiTurno.Clear()
         Dim pronto As New ManualResetEventSlim(False)
         thread = New Thread(Sub()
                                 Dim app = Global.FenlaRix._0.My.MyProject.Application

@@ -1,4 +1,3 @@
-Imports System.Globalization
 
 ''' <summary>
 ''' What the card tests share: the rows they start from (worker 10, Rossi Mario, present on Giorno
@@ -23,14 +22,6 @@ Public Module Schede
                       "values (5, @p0, 19, 1, @p1, 1, 1, 80, 0, @p2, 0, 1)", Giorno, "10", "")
         TestDb.Esegui("insert into presenza (id, data, settimana, matricola, stato, turno, ore_tot, sabato) values (1, @p0, 19, @p1, 0, 1, 0, 0)", Giorno, "10")
     End Sub
-
-    ''' <summary>
-    ''' The rows of a query, each as its values joined by "|" (numbers with a dot).
-    ''' </summary>
-    Public Function Righe(ByVal sql As String) As String()
-        Return TestDb.Leggi(sql).Rows.Cast(Of DataRow).Select(
-            Function(r) String.Join("|", r.ItemArray.Select(Function(v) Convert.ToString(v, CultureInfo.InvariantCulture)))).ToArray
-    End Function
 
 End Module
 
