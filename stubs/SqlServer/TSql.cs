@@ -1,3 +1,4 @@
+// Part of the stand-in for Microsoft SQL Server (see Program.cs).
 using System.Text;
 
 // T-SQL → PostgreSQL, rule by rule; each rule names the code that sends such SQL.

@@ -1,3 +1,4 @@
+// Part of the stand-in for Microsoft SQL Server (see Program.cs).
 using System.Net.Sockets;
 using System.Text;
 using Npgsql;

@@ -1,3 +1,4 @@
+// Part of the stand-in for Microsoft SQL Server (see Program.cs).
 using System.Numerics;
 using System.Text;
 
