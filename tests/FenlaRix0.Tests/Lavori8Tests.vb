@@ -405,10 +405,6 @@ Public Class Lavori8Tests
         Next
     End Sub
 
-    Private Shared Function Schede(Of T As Control)(ByVal pagine As TabControl) As List(Of T)
-        Return pagine.TabPages.Cast(Of TabPage).SelectMany(Function(pagina) pagina.Controls(0).Controls.OfType(Of T)).ToList
-    End Function
-
     Private Shared Function Tessera(ByVal matricola As String) As selezioneOperaio
         Return Schede(Of selezioneOperaio)(Forms.frmSelezioneOperai.ElencoOperai).Single(Function(t) t.RestituisciMatricola = matricola)
     End Function

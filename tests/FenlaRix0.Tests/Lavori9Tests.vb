@@ -60,14 +60,6 @@ Public Class Lavori9Tests
                  End Sub)
     End Sub
 
-    Private Shared Function Schede(Of T As Control)(ByVal contenitore As Control) As List(Of T)
-        Dim trovate As New List(Of T)
-        For Each c As Control In contenitore.Controls
-            If TypeOf c Is T Then trovate.Add(DirectCast(c, T)) Else trovate.AddRange(Schede(Of T)(c))
-        Next
-        Return trovate
-    End Function
-
     Private Shared Function Tabella(ByVal modulo As Form, ByVal griglia As String) As DataTable
         Return DirectCast(DirectCast(modulo.Controls.Find(griglia, True)(0), DataGridView).DataSource, DataTable)
     End Function

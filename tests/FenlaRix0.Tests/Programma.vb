@@ -36,7 +36,7 @@ Public NotInheritable Class Programma
                                                             AddHandler controllo.Tick, Sub()
                                                                                            principale = Global.FenlaRix._0.My.MyProject.Forms.frmMain
                                                                                            pronto.Set()
-                                                                                           RispondiMessaggi()
+                                                                                           FinestreMessaggio.Rispondi(Messaggi, Risposte)
                                                                                        End Sub
                                                             controllo.Start()
                                                         End Sub
@@ -78,17 +78,6 @@ Public NotInheritable Class Programma
             If Now > fine Then Throw New TimeoutException("Condition not met in " & secondi & " s")
             Thread.Sleep(50)
         End While
-    End Sub
-
-    Private Sub RispondiMessaggi()
-        For Each f As Form In Application.OpenForms
-            If f.GetType.Name = "MessageBoxForm" Then
-                Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                Messaggi.Add(f.Text & "|" & CStr(testo.GetValue(f)))
-                f.DialogResult = If(Risposte.Count > 0, Risposte.Dequeue, DialogResult.OK)
-                Exit For
-            End If
-        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -79,15 +79,24 @@ Public Module Sessione
         programma.Esegui(Sub() Forms.frmSelezioneOperai.cmdContinua.PerformClick())
         programma.Attendi(Function() Aperta(Of frmPresenze)())
         programma.Esegui(Sub()
-                             For Each pagina As TabPage In Forms.frmPresenze.TabellaPresenze.TabPages
-                                 For Each scheda As PMControls.StatoPresenza In pagina.Controls(0).Controls
-                                     scheda.cmbStato.SelectedIndex = 0
-                                 Next
+                             For Each scheda As PMControls.StatoPresenza In Schede(Of PMControls.StatoPresenza)(Forms.frmPresenze.TabellaPresenze)
+                                 scheda.cmbStato.SelectedIndex = 0
                              Next
                              Forms.frmPresenze.cmdAvanti.PerformClick()
                          End Sub)
         programma.Attendi(Function() Aperta(Of frmMenuProduzione)())
     End Sub
+
+    ''' <summary>
+    ''' The cards of type T inside a form's container (a page's layout panel, a tab control…), in order.
+    ''' </summary>
+    Public Function Schede(Of T As Control)(ByVal contenitore As Control) As List(Of T)
+        Dim trovate As New List(Of T)
+        For Each c As Control In contenitore.Controls
+            If TypeOf c Is T Then trovate.Add(DirectCast(c, T)) Else trovate.AddRange(Schede(Of T)(c))
+        Next
+        Return trovate
+    End Function
 
     ''' <summary>
     ''' Whether a form of that type is open and visible (without creating its default instance).

@@ -44,11 +44,7 @@ Public NotInheritable Class Ospite
     End Sub
 
     Private Sub Rispondi() Handles timer.Tick
-        Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm")
-        If box Is Nothing Then Return
-        Dim testo = box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Messaggi.Add(box.Text & "|" & CStr(testo.GetValue(box)))
-        box.DialogResult = If(Risposte.Count > 0, Risposte.Dequeue, DialogResult.OK)
+        FinestreMessaggio.Rispondi(Messaggi, Risposte)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
