@@ -8,7 +8,7 @@ Public Class AvvioTests
     ''' </summary>
     <Fact>
     Public Sub AvvioApreAccessoNelMenuPrincipale()
-        TestDb.Svuota("cdc_operai", "estrazione", "utilizzo_macchine", "utilizzo_esplosivo", "utilizzo_materiale", "ripiena", "rapportino", "presenza", "BloccoInserimento", "permessi", "operaio", "turno")
+        Sessione.SvuotaTutto()
         TestDb.Esegui("insert into turno (id, nome, attivo, visibile_capiturno) values (1, 'MATTINO', 1, 1), (2, 'NOTTE', 1, 1), (3, 'VECCHIO', 0, 1)")
         TestDb.Esegui("insert into operaio (matricola, cognome, nome, nota, capoturno, turno, attivo, visibile_capiturno) values " &
                       "('10', 'Rossi', 'Mario', '', 1, 0, 1, 1), ('11', 'Neri', 'Anna', '', 1, 0, 1, 1), ('12', 'Blu', 'Ugo', '', 0, 0, 1, 1)")

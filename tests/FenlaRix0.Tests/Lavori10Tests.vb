@@ -5,16 +5,8 @@ Imports FenlaRix._0
 ''' attendance) and the surveys, each reached from the production menu as the shift leader does.
 ''' </summary>
 Public Class Lavori10Tests
-    Implements IDisposable
 
     Private Shared ReadOnly Lunedi As New Date(2026, 12, 14)
-
-    ''' <summary>
-    ''' Removes the rows that would keep a test starting without Sessione.Base from emptying operaio.
-    ''' </summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        TestDb.Svuota("indennita_assegnate", "anomalie_presenze_operai")
-    End Sub
 
     ''' <summary>
     ''' The program on the base rows, logged in on the day, with the menu of the communications to

@@ -19,10 +19,7 @@ Public Module Sessione
     ''' zone and kind of work, machines, an explosive and materials.
     ''' </summary>
     Public Sub Base()
-        TestDb.Svuota("attivita_rapportino", "cdc_operai", "estrazione", "utilizzo_macchine", "utilizzo_esplosivo", "utilizzo_materiale", "ripiena",
-                      "rapportino", "presenza", "BloccoInserimento", "indennita_assegnate", "indennita", "anomalie_presenze_operai", "sondaggi",
-                      "metri_esplorazione", "trasportato", "AttivitaMacchine", "macchine", "esplosivo", "materiale", "lavoro", "cantiere",
-                      "livelli", "stato_presenza", "permessi", "operaio", "turno", "setup", "GlossarioAttivitaCantieri")
+        SvuotaTutto()
         TestDb.Esegui("insert into setup (id, coefficiente) values (1, 80)")
         TestDb.Esegui("insert into turno (id, nome, attivo, visibile_capiturno) values (1, 'PRIMO TURNO', 1, 1), (2, 'SECONDO TURNO', 1, 1)")
         TestDb.Esegui("insert into operaio (matricola, cognome, nome, nota, capoturno, turno, attivo, visibile_capiturno) values " &
@@ -59,6 +56,16 @@ Public Module Sessione
                       "(1, 'BULLONI', 1, 1, 1, 0, 0, 1, 0, 'pz', 0, NULL, 0, 0), (2, 'CEMENTO', 2, 0, 0, 1, 0, 1, 0, 'kg', 1, NULL, 1, 0), " &
                       "(3, 'FLUIDIFICANTE', 3, 0, 0, 1, 0, 1, 0, 'l', 1, NULL, 0, 1), (4, 'SABBIA', 4, 0, 0, 1, 0, 1, 0, 'kg', 1, 50, 0, 0), " &
                       "(5, 'OLIO', 5, 0, 0, 0, 1, 1, 0, 'l', 0, NULL, 0, 0)")
+    End Sub
+
+    ''' <summary>
+    ''' Empties every table of PM that the program's tests fill, children before their parents.
+    ''' </summary>
+    Public Sub SvuotaTutto()
+        TestDb.Svuota("attivita_rapportino", "cdc_operai", "estrazione", "utilizzo_macchine", "utilizzo_esplosivo", "utilizzo_materiale", "ripiena",
+                      "rapportino", "presenza", "BloccoInserimento", "indennita_assegnate", "indennita", "anomalie_presenze_operai", "sondaggi",
+                      "metri_esplorazione", "trasportato", "AttivitaMacchine", "macchine", "esplosivo", "materiale", "lavoro", "cantiere",
+                      "livelli", "stato_presenza", "permessi", "operaio", "turno", "setup", "GlossarioAttivitaCantieri")
     End Sub
 
     ''' <summary>
