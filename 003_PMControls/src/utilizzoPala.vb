@@ -117,17 +117,17 @@ Public Class utilizzoPala
         cmbSterileTalcoso.Items.Clear()
 
 
-        cmbBianco.Items.Add("0")
+        cmbBianco.Items.Add(0.0)
         cmbBianco.SelectedIndex = 0
-        cmbDoc.Items.Add("0")
+        cmbDoc.Items.Add(0.0)
         cmbDoc.SelectedIndex = 0
-        cmbGrigio.Items.Add("0")
+        cmbGrigio.Items.Add(0.0)
         cmbGrigio.SelectedIndex = 0
-        cmbOre.Items.Add("0")
+        cmbOre.Items.Add(0.0)
         cmbOre.SelectedIndex = 0
-        cmbSterile.Items.Add("0")
+        cmbSterile.Items.Add(0.0)
         cmbSterile.SelectedIndex = 0
-        cmbSterileTalcoso.Items.Add("0")
+        cmbSterileTalcoso.Items.Add(0.0)
         cmbSterileTalcoso.SelectedIndex = 0
         ' benne
         i = minBenne

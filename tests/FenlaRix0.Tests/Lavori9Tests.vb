@@ -141,6 +141,22 @@ Public Class Lavori9Tests
     End Sub
 
     ''' <summary>
+    ''' A loader whose grey, doc and sterile counts are 0 opens for editing with those counts at 0,
+    ''' so CONFERMA E PROCEDI computes its production and returns to the details; the counts stay 0.
+    ''' </summary>
+    <Fact>
+    Public Sub ModificaPalaConConteggiAZero()
+        NelMenu(Sub(p)
+                    Rapportino(1, 1, 1)
+                    Righe(1)
+                    TestDb.Esegui("update estrazione set grigio = 0, doc = 0, sterile = 0")
+                    ApriDettagli(p, 0)
+                    Modifica(Of utilizzoPala)(p, "cmdModificaPale", Function() Forms.frmDatiPale, Sub(s) s.cmbOre.SelectedItem = 6.0, "grdPale", "ore", "select ore from estrazione where rapportino = @p0")
+                    Assert.Equal({"3|0|0|0|0"}, TestDb.Righe("select bianco, grigio, doc, sterile, sterile_talcoso from estrazione"))
+                End Sub)
+    End Sub
+
+    ''' <summary>
     ''' STAMPA RIEPILOGO prints the report's header and one section per kind of row.
     ''' </summary>
     <Fact>
