@@ -160,7 +160,6 @@ Partial Class lavoroOperaiOfficina
         Me.nudOre.Name = "nudOre"
         Me.nudOre.Size = New System.Drawing.Size(119, 26)
         Me.nudOre.TabIndex = 8
-        Me.nudOre.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'lavoroOperaiOfficina
         '

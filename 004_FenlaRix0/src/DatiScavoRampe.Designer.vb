@@ -180,7 +180,6 @@ Partial Class DatiScavoRampe
         Me.nudMetri.Name = "nudMetri"
         Me.nudMetri.Size = New System.Drawing.Size(120, 29)
         Me.nudMetri.TabIndex = 3
-        Me.nudMetri.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'DatiScavoRampe
         '

@@ -177,7 +177,6 @@ Partial Class frmMetriAvanzamento
         Me.nudMetri.Name = "nudMetri"
         Me.nudMetri.Size = New System.Drawing.Size(120, 29)
         Me.nudMetri.TabIndex = 3
-        Me.nudMetri.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'frmMetriAvanzamento
         '

@@ -115,6 +115,7 @@ Partial Class frmRiepilogoAnomaliePresenze
         Me.grdAnomalie.Margin = New System.Windows.Forms.Padding(50, 3, 50, 3)
         Me.grdAnomalie.Name = "grdAnomalie"
         Me.grdAnomalie.ReadOnly = True
+        Me.grdAnomalie.RowTemplate.Height = 30
         Me.grdAnomalie.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdAnomalie.Size = New System.Drawing.Size(895, 417)
         Me.grdAnomalie.TabIndex = 0

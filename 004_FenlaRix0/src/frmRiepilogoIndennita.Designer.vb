@@ -114,6 +114,7 @@ Partial Class frmRiepilogoIndennita
         Me.grdIndennita.Margin = New System.Windows.Forms.Padding(50, 3, 50, 3)
         Me.grdIndennita.Name = "grdIndennita"
         Me.grdIndennita.ReadOnly = True
+        Me.grdIndennita.RowTemplate.Height = 30
         Me.grdIndennita.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdIndennita.Size = New System.Drawing.Size(720, 295)
         Me.grdIndennita.TabIndex = 0

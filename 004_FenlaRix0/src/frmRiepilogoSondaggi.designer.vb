@@ -110,6 +110,7 @@ Partial Class frmRiepilogoSondaggi
     Me.grdSondaggi.Margin = New System.Windows.Forms.Padding(50, 3, 50, 3)
     Me.grdSondaggi.Name = "grdSondaggi"
     Me.grdSondaggi.ReadOnly = True
+    Me.grdSondaggi.RowTemplate.Height = 30
     Me.grdSondaggi.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
     Me.grdSondaggi.Size = New System.Drawing.Size(889, 425)
     Me.grdSondaggi.TabIndex = 0

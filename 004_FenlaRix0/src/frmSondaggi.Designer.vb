@@ -118,7 +118,6 @@ Partial Class frmSondaggi
         Me.nudTurni.Name = "nudTurni"
         Me.nudTurni.Size = New System.Drawing.Size(203, 29)
         Me.nudTurni.TabIndex = 18
-        Me.nudTurni.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label9
         '
@@ -413,7 +412,6 @@ Partial Class frmSondaggi
         Me.nudMetri.Name = "nudMetri"
         Me.nudMetri.Size = New System.Drawing.Size(202, 29)
         Me.nudMetri.TabIndex = 17
-        Me.nudMetri.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'frmSondaggi
         '
