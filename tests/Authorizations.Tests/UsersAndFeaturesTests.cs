@@ -57,11 +57,11 @@ public class UsersAndFeaturesTests
     }
 
     [Fact]
-    public void LoadFeaturesByUsernameLeavesTheListAsItWasForAnUnknownUser()
+    public void LoadFeaturesByUsernameClearsTheListForAnUnknownUser()
     {
         AuthorizationGlobals.Instance.LoadFeaturesByUsername(db, "nessuno");
 
-        Assert.Equal(new[] { FeaturesApplicative.PMDM_ReportGlobale }, caricate.Keys);
+        Assert.Empty(caricate);
     }
 
     [Fact]

@@ -164,13 +164,16 @@ namespace EVNODOR.Authorizations.DAL
         /// </summary>
         public void LoadFeaturesByUsername(SecurityDataModel db, String username)
         {
-            // An unknown username leaves the current feature list untouched rather than clearing
-            // it.
+            // An unknown username clears the current feature list.
             users_Data user = db.users_Data.FirstOrDefault(x => x.UserName == username);
             if (user != null)
             {
                 Guid userId = user.RefUserId;
                 LoadFeaturesByUserId(db, userId);
+            }
+            else
+            {
+                _userFeaturesList.Clear();
             }
         }
 
