@@ -3,6 +3,7 @@ using System.Linq;
 using System.Data;
 using System.Data.Objects;
 using System.Data.Objects.DataClasses;
+using System.Text.RegularExpressions;
 using System.Web.Security;
 using EVNODOR.Authorizations.DAL.Model;
 using LinqDataAccess;
@@ -60,6 +61,10 @@ namespace EVNODOR.Authorizations.DAL.Repository
             {
                 // ResetPassword returns a generated password that is then replaced, so the new
                 // password is set without knowing the old one.
+                if (!MeetsPasswordRules(_currentUser.Password))
+                {
+                    throw new ArgumentException("Errore aggiornamento utente: password non valida");
+                }
                 aspnetUser.ChangePassword(aspnetUser.ResetPassword(), _currentUser.Password);
                 // FirstOrDefault may return null when no profile row matches, and the assignments
                 // below would then throw.
@@ -73,6 +78,16 @@ namespace EVNODOR.Authorizations.DAL.Repository
             // Runs even when no membership user was found, committing any other pending changes.
             db.SaveChanges();
         }
+        private static bool MeetsPasswordRules(string password)
+        {
+            if (String.IsNullOrEmpty(password) || password.Length < Membership.MinRequiredPasswordLength)
+                return false;
+            if (password.Count(c => !Char.IsLetterOrDigit(c)) < Membership.MinRequiredNonAlphanumericCharacters)
+                return false;
+            return String.IsNullOrEmpty(Membership.PasswordStrengthRegularExpression)
+                || Regex.IsMatch(password, Membership.PasswordStrengthRegularExpression);
+        }
+
         internal void DeleteUser(SecurityDataModel db, UserData _currentUser)
         {
             users_Data usersData = db.users_Data.FirstOrDefault(x => x.UserName == _currentUser.Username);
