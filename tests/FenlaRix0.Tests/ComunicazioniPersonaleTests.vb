@@ -4,7 +4,7 @@ Imports FenlaRix._0
 ''' The communications to the personnel office (allowances, absences and anomalies, Saturday
 ''' attendance) and the surveys, each reached from the production menu as the shift leader does.
 ''' </summary>
-Public Class Lavori10Tests
+Public Class ComunicazioniPersonaleTests
 
     Private Shared ReadOnly Lunedi As New Date(2026, 12, 14)
 

@@ -9,7 +9,7 @@ Imports PMControls
 ''' reports are inserted as the entry forms write them; printouts are read back from the Office
 ''' stand-in's print folder.
 ''' </summary>
-Public Class Lavori9Tests
+Public Class ModificaEStampaRapportiniTests
 
     Private Shared ReadOnly Giorno As New Date(2026, 12, 14)
 

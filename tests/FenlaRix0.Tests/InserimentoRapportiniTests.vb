@@ -6,7 +6,7 @@ Imports PMControls
 ''' The shift leader's jobs from the login to a report entered or cancelled, driven through the
 ''' forms' own handlers, with the database read afterwards.
 ''' </summary>
-Public Class Lavori8Tests
+Public Class InserimentoRapportiniTests
 
     Private Shared ReadOnly Lunedi As New Date(2026, 12, 14)
 
