@@ -126,7 +126,7 @@ Public Class ConsumiGasolio
       End If
 
       ' Per-cost-centre allocation runs only when a waste share was actually assigned.
-      If totaleScavo > impostazioniAttuali.minScavo1 And gasolio_scavo > 0 Then
+      If totaleScavo >= impostazioniAttuali.minScavo1 And gasolio_scavo > 0 Then
         listaSterile = datiSterile.TotaleSterilePerCdc(dataInizio, dataFine)
         For Each sterileCdc In listaSterile
           If hash.ContainsKey(sterileCdc.cdc) Then
@@ -173,7 +173,7 @@ Public Class ConsumiGasolio
           End If
         Next
       End If
-      If totaleRipiena > impostazioniAttuali.minRipiena1 And gasolio_ripiena > 0 Then
+      If totaleRipiena >= impostazioniAttuali.minRipiena1 And gasolio_ripiena > 0 Then
         listaRipiena = datiRipiena.TotaleRipienaPerCdc(dataInizio, dataFine)
         For Each ripienaCdc In listaRipiena
           If hash.ContainsKey(ripienaCdc.cdc) Then
