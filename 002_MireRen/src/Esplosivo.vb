@@ -128,8 +128,10 @@ Public Class Esplosivo
         Try
             utility.EseguiSql(sql)
             If tempEsplosivo.attivo Then
+                elencoEsplosiviInattivi.Remove(tempEsplosivo.id)
                 elencoEsplosiviAttivi.Item(tempEsplosivo.id) = tempEsplosivo
             Else
+                elencoEsplosiviAttivi.Remove(tempEsplosivo.id)
                 elencoEsplosiviInattivi.Item(tempEsplosivo.id) = tempEsplosivo
             End If
         Catch ex As Exception
