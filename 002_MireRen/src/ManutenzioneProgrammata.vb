@@ -120,7 +120,11 @@ Public Class ManutenzioneProgrammata
         Try
             utility.EseguiSql(cmd)
 
-            elencoManutenzioneProgrammataAttivi.Add(nuovoRecord.id, nuovoRecord)
+            If nuovoRecord.attivo Then
+                elencoManutenzioneProgrammataAttivi.Add(nuovoRecord.id, nuovoRecord)
+            Else
+                elencoManutenzioneProgrammataInattivi.Add(nuovoRecord.id, nuovoRecord)
+            End If
         Catch ex As Exception
             utility.ChiudiConnessione()
             Throw New Exception("Errore inserimento manutenzione programmata. " & ex.Message)
@@ -129,7 +133,7 @@ Public Class ManutenzioneProgrammata
 
     ''' <summary>
     ''' Only descrizione and scadenza are updated; attivo is left unchanged in the database. The
-    ''' active list entry is added or replaced through Item.
+    ''' entry is replaced in the list that already holds it.
     ''' </summary>
     Public Sub ModificaManutenzioneProgrammata(ByVal tempRecord As recordManutenzioneProgrammata)
         Dim cmd As String
@@ -141,7 +145,11 @@ Public Class ManutenzioneProgrammata
 
         Try
             utility.EseguiSql(cmd)
-            elencoManutenzioneProgrammataAttivi.Item(tempRecord.id) = tempRecord
+            If elencoManutenzioneProgrammataInattivi.ContainsKey(tempRecord.id) Then
+                elencoManutenzioneProgrammataInattivi.Item(tempRecord.id) = tempRecord
+            Else
+                elencoManutenzioneProgrammataAttivi.Item(tempRecord.id) = tempRecord
+            End If
         Catch ex As Exception
             utility.ChiudiConnessione()
             Throw New Exception("Errore modifica manutenzione programmata. " & ex.Message)
