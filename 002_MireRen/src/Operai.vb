@@ -63,6 +63,8 @@ Public Class Operai
 
             Return elencoOperai
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento operai. " _
                                            & ex.Message)
         End Try
@@ -101,6 +103,8 @@ Public Class Operai
 
             Return elencoOperai
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento operai. " _
                                            & ex.Message)
         End Try
@@ -144,6 +148,8 @@ Public Class Operai
             utility.ChiudiConnessione()
 
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento operai attivi. " _
                                            & ex.Message)
         End Try
@@ -170,6 +176,8 @@ Public Class Operai
             dr.Close()
             utility.ChiudiConnessione()
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento operai inattivi. " _
                                & ex.Message)
         End Try
@@ -304,8 +312,10 @@ Public Class Operai
             If tempOperaio.attivo Then
                 ' Indexer assignment replaces the entry, or adds it if the key is missing.
                 elencoOperaiAttivi.Item(tempOperaio.matricola) = tempOperaio
+                elencoOperaiInattivi.Remove(tempOperaio.matricola)
             Else
                 elencoOperaiInattivi.Item(tempOperaio.matricola) = tempOperaio
+                elencoOperaiAttivi.Remove(tempOperaio.matricola)
             End If
 
         Catch ex As Exception
