@@ -16,7 +16,7 @@ Public Class OreOperaiOfficina
 
     Public Function getOreOperaiOfficinaByIntervento(ByVal idIntervento As Integer) As List(Of recordOreOperaiOfficina)
         Dim sql As String
-        Dim dr As SqlClient.SqlDataReader
+        Dim dr As SqlClient.SqlDataReader = Nothing
 
         Dim elencoOre As New List(Of recordOreOperaiOfficina)
         ' Reused for every row; since it is a structure, each Add stores a copy. Only id,
@@ -24,7 +24,7 @@ Public Class OreOperaiOfficina
         ' default values.
         Dim tempData As New recordOreOperaiOfficina
 
-        sql = "select ore.id, o.matricola, o.cognome, o.nome, ore.ore "
+        sql = "select ore.id, ore.matricola, o.cognome, o.nome, ore.ore "
         sql += "from ore_operai_officina as ore "
         sql += "left join operaio as o on o.matricola = ore.matricola "
         sql += "where ore.intervento = " & idIntervento
@@ -48,6 +48,8 @@ Public Class OreOperaiOfficina
             Return elencoOre
 
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento dati ore operai." & ex.Message)
         End Try
     End Function
@@ -92,7 +94,7 @@ Public Class OreOperaiOfficina
 
     Public Function countOreOperaio(ByVal matricola As String, ByVal giorno As Date) As Double
         Dim sql As String
-        Dim dr As SqlClient.SqlDataReader
+        Dim dr As SqlClient.SqlDataReader = Nothing
         Dim oreTot As Double
 
         ' Totals hours across all interventions for the worker on that day. SUM over no rows
@@ -118,6 +120,8 @@ Public Class OreOperaiOfficina
             Return oreTot
 
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore conteggio ore operai officina! " & ex.Message)
         End Try
 
