@@ -106,7 +106,11 @@ Public Class PostiInterventiOfficina
         Try
             utility.EseguiSql(sql)
 
-            elencoPostiInterventiAttivi.Add(nuovoPosto.id, nuovoPosto)
+            If nuovoPosto.attivo Then
+                elencoPostiInterventiAttivi.Add(nuovoPosto.id, nuovoPosto)
+            Else
+                elencoPostiInterventiInattivi.Add(nuovoPosto.id, nuovoPosto)
+            End If
 
         Catch ex As Exception
             utility.ChiudiConnessione()
@@ -132,7 +136,13 @@ Public Class PostiInterventiOfficina
             utility.EseguiSql(sql)
 
             'aggiorno elenchi in memoria
-            elencoPostiInterventiAttivi.Item(tempPosto.id) = tempPosto
+            If tempPosto.attivo Then
+                elencoPostiInterventiInattivi.Remove(tempPosto.id)
+                elencoPostiInterventiAttivi.Item(tempPosto.id) = tempPosto
+            Else
+                elencoPostiInterventiAttivi.Remove(tempPosto.id)
+                elencoPostiInterventiInattivi.Item(tempPosto.id) = tempPosto
+            End If
 
         Catch ex As Exception
             utility.ChiudiConnessione()
