@@ -129,6 +129,8 @@ Public Class RapportoTecnico
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
+
             ' Only the message text of the inner exception is kept; its type and stack trace are
             ' lost.
             Throw New Exception("Errore calcolo indice ore operai. " & ex.Message)
@@ -192,6 +194,8 @@ Public Class RapportoTecnico
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
+
             Throw New Exception("Errore calcolo indice consumo esplosivo. " & ex.Message)
 
         End Try
@@ -252,6 +256,7 @@ Public Class RapportoTecnico
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore calcolo indice consumo materiale. " & ex.Message)
 
         End Try
@@ -323,6 +328,7 @@ Public Class RapportoTecnico
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore calcolo indice consumo ore operai. " & ex.Message)
 
         End Try
@@ -393,6 +399,7 @@ Public Class RapportoTecnico
             '4)
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore calcolo indice consumo esplosivo. " & ex.Message)
 
         End Try
@@ -461,6 +468,7 @@ Public Class RapportoTecnico
             '4)
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore calcolo indice consumo materiale. " & ex.Message)
 
         End Try
@@ -542,6 +550,7 @@ Public Class RapportoTecnico
             '4)
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore calcolo indice consumo esplosivo. " & ex.Message)
 
         End Try
@@ -617,6 +626,7 @@ Public Class RapportoTecnico
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore calcolo indice consumo materiale. " & ex.Message)
 
         End Try
@@ -692,6 +702,7 @@ Public Class RapportoTecnico
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore calcolo indice consumo materiale. " & ex.Message)
 
         End Try
