@@ -123,7 +123,7 @@ Public Class RepartiOfficina
         Try
 
             utility.EseguiSql(sql)
-            elencoRepartiAttivi.Add(nuovoReparto.id, nuovoReparto)
+            If nuovoReparto.attivo Then elencoRepartiAttivi.Add(nuovoReparto.id, nuovoReparto) Else elencoRepartiInattivi.Add(nuovoReparto.id, nuovoReparto)
 
         Catch ex As Exception
             utility.ChiudiConnessione() : Throw New Exception("Errore inserimento nuovo sistema officina. " & ex.Message)
@@ -149,7 +149,8 @@ Public Class RepartiOfficina
 
             utility.EseguiSql(sql)
             ' The Item setter replaces an existing entry and adds one when the id is absent.
-            elencoRepartiAttivi.Item(tempReparto.id) = tempReparto
+            elencoRepartiAttivi.Remove(tempReparto.id) : elencoRepartiInattivi.Remove(tempReparto.id)
+            If tempReparto.attivo Then elencoRepartiAttivi.Item(tempReparto.id) = tempReparto Else elencoRepartiInattivi.Item(tempReparto.id) = tempReparto
 
         Catch ex As Exception
             utility.ChiudiConnessione() : Throw New Exception("Errore modifica sistema officina. " & ex.Message)
