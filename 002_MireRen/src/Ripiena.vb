@@ -24,13 +24,13 @@ Public Class Ripiena
     Public Function CaricaDati(ByVal idRapportino As Integer) As Hashtable
 
         Dim sql As String
-        Dim reader As SqlClient.SqlDataReader
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Dim record As recordRipiena
         Dim elenco As New Hashtable
 
         sql = "select r.id, r.mezzo, r.ore, r.viaggi, m.descrizione, m.mq "
         ' The left join leaves descrizione and mq NULL for a vehicle missing from macchine.
-        ' Assigning those NULLs below throws.
+        ' Those NULLs are read below as an empty description and zero square metres.
         sql += "from ripiena as r left join macchine as m on r.mezzo = m.id "
         sql += "where r.rapportino = " & idRapportino
 
@@ -45,8 +45,16 @@ Public Class Ripiena
                 ' structure, Add stores a separate copy each time.
                 record.id = reader.Item("id")
                 record.idMezzo = reader.Item("mezzo")
-                record.descMezzo = reader.Item("descrizione")
-                record.mqMezzo = reader.Item("mq")
+                If IsDBNull(reader.Item("descrizione")) Then
+                    record.descMezzo = ""
+                Else
+                    record.descMezzo = reader.Item("descrizione")
+                End If
+                If IsDBNull(reader.Item("mq")) Then
+                    record.mqMezzo = 0
+                Else
+                    record.mqMezzo = reader.Item("mq")
+                End If
                 record.ore = reader.Item("ore")
                 record.viaggi = reader.Item("viaggi")
 
@@ -62,6 +70,8 @@ Public Class Ripiena
             Return elenco
 
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Caricamento non riuscito. " & ex.Message)
         End Try
 
