@@ -154,7 +154,11 @@ Public Class SistemiOfficina
 
             ' The hash table changes only after EseguiSql returns without error, so a failed
             ' insert leaves it as it was.
-            elencoSistemiAttivi.Add(nuovoSistema.id, nuovoSistema)
+            If nuovoSistema.attivo = True Then
+                elencoSistemiAttivi.Add(nuovoSistema.id, nuovoSistema)
+            Else
+                elencoSistemiInattivi.Add(nuovoSistema.id, nuovoSistema)
+            End If
 
         Catch ex As Exception
             utility.ChiudiConnessione()
@@ -191,7 +195,13 @@ Public Class SistemiOfficina
             utility.EseguiSql(istruzione)
 
             'aggiorna la tabella hash
-            elencoSistemiAttivi.Item(tempSistema.id) = tempSistema
+            If tempSistema.attivo = True Then
+                elencoSistemiInattivi.Remove(tempSistema.id)
+                elencoSistemiAttivi.Item(tempSistema.id) = tempSistema
+            Else
+                elencoSistemiAttivi.Remove(tempSistema.id)
+                elencoSistemiInattivi.Item(tempSistema.id) = tempSistema
+            End If
 
         Catch ex As Exception
 
