@@ -242,10 +242,12 @@ Public Class StatiPresenza
                 ' Item assignment adds the key when it is missing and replaces the entry
                 ' otherwise.
                 elencoStatiAttivi.Item(tempStato.id) = tempStato
+                elencoStatiInattivi.Remove(tempStato.id)
 
             Else
 
                 elencoStatiInattivi.Item(tempStato.id) = tempStato
+                elencoStatiAttivi.Remove(tempStato.id)
 
             End If
 
@@ -360,6 +362,7 @@ Public Class StatiPresenza
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento stati attivi. " & ex.Message)
 
         End Try
@@ -397,6 +400,7 @@ Public Class StatiPresenza
 
         Catch ex As Exception
 
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento stati inattivi. " & ex.Message)
 
         End Try
