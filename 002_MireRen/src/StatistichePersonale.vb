@@ -179,6 +179,7 @@ Public Class StatistichePersonale
             utility.ChiudiConnessione()
             Return datiAssenteismo
         Catch ex As Exception
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento statistiche assenteismo. " & ex.Message)
         End Try
     End Function
