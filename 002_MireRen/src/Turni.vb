@@ -137,7 +137,11 @@ Public Class Turni
 
         Try
             utility.EseguiSql(sql)
-            elencoTurniAttivi.Add(nuovoTurno.id, nuovoTurno)
+            If nuovoTurno.attivo Then
+                elencoTurniAttivi.Add(nuovoTurno.id, nuovoTurno)
+            Else
+                elencoTurniInattivi.Add(nuovoTurno.id, nuovoTurno)
+            End If
         Catch ex As Exception
             utility.ChiudiConnessione()
             Throw New Exception("Errore inserimento turno. " & ex.Message)
@@ -175,8 +179,10 @@ Public Class Turni
                 ' The indexer adds the entry or replaces it, so this works whether or not the id
                 ' is already cached.
                 elencoTurniAttivi(tempTurno.id) = tempTurno
+                elencoTurniInattivi.Remove(tempTurno.id)
             Else
                 elencoTurniInattivi(tempTurno.id) = tempTurno
+                elencoTurniAttivi.Remove(tempTurno.id)
             End If
         Catch ex As Exception
             utility.ChiudiConnessione()
@@ -191,6 +197,7 @@ Public Class Turni
             utility.EseguiSql(sql)
             ' The database is updated first, and the caches move only if that succeeds. Add throws
             ' if the id is already in the inactive list.
+            tempTurno.attivo = False
             elencoTurniInattivi.Add(tempTurno.id, tempTurno)
             elencoTurniAttivi.Remove(tempTurno.id)
         Catch ex As Exception
@@ -205,6 +212,7 @@ Public Class Turni
             utility.EseguiSql(sql)
             ' Same order as in DisabilitaTurno. Add throws if the id is already among the active
             ' shifts.
+            tempTurno.attivo = True
             elencoTurniAttivi.Add(tempTurno.id, tempTurno)
             elencoTurniInattivi.Remove(tempTurno.id)
         Catch ex As Exception
