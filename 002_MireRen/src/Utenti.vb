@@ -19,7 +19,7 @@ Public Class Utenti
     Public Sub InserisciUtente(ByVal nuovoUtente As datiUtente)
         Dim sql As String
         sql = "insert into permessi (id, utente, password, inserimento, reportistica, gestioneElenchi, adminInserimento, admin, capoturno) " & _
-            "values (" & nuovoUtente.id & ", '" & Replace(nuovoUtente.nominativo, "'", "''") & "', '" & Replace(nuovoUtente.MD5password, "'", "''") & "', 1, 0, 0, 0, 0, " & nuovoUtente.capoturno & ")"
+            "values (" & nuovoUtente.id & ", '" & Replace(nuovoUtente.nominativo, "'", "''") & "', '" & Replace(nuovoUtente.MD5password, "'", "''") & "', 1, 0, 0, 0, 0, '" & Replace(nuovoUtente.capoturno, "'", "''") & "')"
 
         Try
             utility.EseguiSql(sql)
