@@ -60,7 +60,8 @@ Public Class UtilizzoMacchine
             Return returnValue
 
         Catch ex As Exception
-
+            If rdr IsNot Nothing Then rdr.Close()
+            utility.ChiudiConnessione()
         End Try
     End Function
 
@@ -160,6 +161,8 @@ Public Class UtilizzoMacchine
             utility.ChiudiConnessione()
             Return elencoMacchineUsate
         Catch ex As Exception
+            If rdr IsNot Nothing Then rdr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento ore totali utilizzo pale. " & ex.Message)
         End Try
     End Function
@@ -255,6 +258,8 @@ Public Class UtilizzoMacchine
             utility.ChiudiConnessione()
             Return elencoMacchineUsate
         Catch ex As Exception
+            If rdr IsNot Nothing Then rdr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento ore totali utilizzo pale. " & ex.Message)
         End Try
     End Function
@@ -350,6 +355,8 @@ Public Class UtilizzoMacchine
             utility.ChiudiConnessione()
             Return elencoMacchineUsate
         Catch ex As Exception
+            If rdr IsNot Nothing Then rdr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento ore totali utilizzo macchine. " & ex.Message)
         End Try
     End Function
@@ -412,8 +419,8 @@ Public Class UtilizzoMacchine
                 tempRecord.id = rdr("id")
                 tempRecord.idMacchina = rdr("macchina")
                 ' With the left join, a machine id missing from macchine gives a DBNull
-                ' description. Assigning it to a String throws.
-                tempRecord.descMacchina = rdr("descrizione")
+                ' description. ToString turns it into an empty string.
+                tempRecord.descMacchina = rdr("descrizione").ToString()
                 tempRecord.ore = rdr("ore")
                 If (Not rdr.IsDBNull(4)) Then
                     tempRecord.idAttivita = rdr("FK_Attivita")
@@ -428,6 +435,8 @@ Public Class UtilizzoMacchine
             utility.ChiudiConnessione()
             Return elencoUtilizzi
         Catch ex As Exception
+            If rdr IsNot Nothing Then rdr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento dettagli utilizzo macchine. " & ex.Message)
         End Try
     End Function
