@@ -37,8 +37,8 @@ Public Class UtilizzoMaterialeOfficina
             Do While dr.Read
                 tempRecord.id = CInt(dr("id"))
                 tempRecord.id_materiale = CInt(dr("id_materiale"))
-                tempRecord.codMateriale = dr("codice_magazzino")
-                tempRecord.descMateriale = dr("descrizione")
+                tempRecord.codMateriale = dr("codice_magazzino").ToString()
+                tempRecord.descMateriale = dr("descrizione").ToString()
                 tempRecord.quantita = CDbl(dr("quantita"))
                 rStruct.Add(tempRecord)
             Loop
@@ -46,6 +46,8 @@ Public Class UtilizzoMaterialeOfficina
             utility.ChiudiConnessione()
             Return rStruct
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento dati utilizzo materiali. " & ex.Message)
         End Try
 
