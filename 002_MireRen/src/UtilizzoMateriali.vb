@@ -21,7 +21,7 @@ Public Class UtilizzoMateriali
 
         Dim sql As String
 
-        Dim dr As SqlDataReader
+        Dim dr As SqlDataReader = Nothing
         Dim tempRecord As recordUtilizzoMateriali
         Dim tempHashtable As New Hashtable
 
@@ -36,7 +36,7 @@ Public Class UtilizzoMateriali
                 tempRecord.id = dr("id")
                 tempRecord.idMateriale = dr("materiale")
                 tempRecord.quantita = dr("quantita")
-                tempRecord.descMateriale = dr("descrizione")
+                tempRecord.descMateriale = If(IsDBNull(dr("descrizione")), "", dr("descrizione"))
                 ' The unit is NULL when the column is empty or the left join finds no material,
                 ' and it is stored as "".
                 If IsDBNull(dr("unita")) Then
@@ -51,6 +51,8 @@ Public Class UtilizzoMateriali
             utility.ChiudiConnessione()
             Return tempHashtable
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento dettagli utilizzo esplosivo. " & ex.Message)
         End Try
 
