@@ -220,6 +220,7 @@ Public Class lavoroOperai
 
             Return ore
         Catch ex As Exception
+            utility.ChiudiConnessione()
             Throw New Exception("Errore nel calcolare le ore totali degli operai. " & ex.Message)
         End Try
     End Function
@@ -257,6 +258,7 @@ Public Class lavoroOperai
 
             Return datiCaricati
         Catch ex As Exception
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento dati da cdc_operai. " & ex.Message)
         End Try
     End Function
