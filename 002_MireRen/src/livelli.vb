@@ -175,6 +175,8 @@ Public Class livelli
 
         Try
             utility.EseguiSql(cmd)
+            If tempLivello.attivo Then elencoLivelliInattivi.Remove(tempLivello.id)
+            If Not tempLivello.attivo Then elencoLivelliAttivi.Remove(tempLivello.id)
             ' Assigning through Item adds the key when it is missing and replaces the entry
             ' otherwise.
             If tempLivello.attivo Then elencoLivelliAttivi.Item(tempLivello.id) = tempLivello
