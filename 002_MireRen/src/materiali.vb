@@ -20,7 +20,7 @@ Public Class Materiali
         ' matched on the sheet keep 0 for both.
         Dim MapDescription As Hashtable = New Hashtable
         Dim ExcelApp As New Excel.Application
-        Dim ExcelWb As Excel.Workbook
+        Dim ExcelWb As Excel.Workbook = Nothing
         Dim ExcelSheet As Excel.Worksheet
         Dim Line As Integer
         Dim rigaMaterialiConsumi As consumiMateriale
@@ -68,6 +68,7 @@ Public Class Materiali
             utility.ChiudiConnessione()
         Catch err As Exception
             utility.ChiudiConnessione()
+            ExcelApp.Quit()
             Throw New Exception("Errore calcolo consumi materiale. " & err.Message)
         End Try
 
@@ -114,10 +115,13 @@ Public Class Materiali
                     MapDescription.Item(desc) = rigaMaterialiConsumi
                 End If
                 Line = Line + 1
+                xlRange = ExcelSheet.Cells(Line, 1)
             End While
             ExcelWb.Close()
             ExcelApp.Quit()
         Catch err As Exception
+            If ExcelWb IsNot Nothing Then ExcelWb.Close(False)
+            ExcelApp.Quit()
             Throw New Exception("Errore importazione disponibilità magazzino da stock report. " & err.Message)
         End Try
 
@@ -151,6 +155,7 @@ Public Class Materiali
         Try
             datiPresi = utility.LeggiDati(sqlstr)
         Catch err As Exception
+            utility.ChiudiConnessione()
             Throw New Exception("Errore nella lettura dati dei materiali attivi dal database " & err.Message)
         End Try
 
@@ -223,6 +228,8 @@ Public Class Materiali
                 elencoMaterialiAttivi.Add(tempMateriale)
             End While
         Catch err As Exception
+            datiPresi.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore nella lettura del data reader. " & err.Message)
         End Try
 
@@ -240,6 +247,7 @@ Public Class Materiali
         Try
             datiPresi = utility.LeggiDati(sqlstr)
         Catch err As Exception
+            utility.ChiudiConnessione()
             Throw New Exception("Errore nella lettura dati dei materiali inattivi dal database " & err.Message)
         End Try
 
@@ -305,6 +313,8 @@ Public Class Materiali
                 elencoMaterialiInattivi.Add(tempMateriale)
             End While
         Catch err As Exception
+            datiPresi.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore nella lettura del data reader. " & err.Message)
         End Try
 
