@@ -26,6 +26,9 @@ Public Class Subledger
         Dim TempDR As SqlClient.SqlDataReader
         Dim tempSubledger As elementoSubledger
 
+        elencoSubledgerAttivi.Clear()
+        elencoSubledgerInattivi.Clear()
+
         SQL = "select * from subledger"
 
         Try
@@ -57,6 +60,7 @@ Public Class Subledger
         Catch ex As Exception
             ' Only the inner message is kept; the type and stack trace of the original
             ' exception are not passed on.
+            mdlVariabili.utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento dati. " & ex.Message)
         End Try
 
@@ -126,7 +130,11 @@ Public Class Subledger
             ' throws they stay as they were.
             mdlVariabili.utility.EseguiSql(SQL)
 
-            elencoSubledgerAttivi.Add(nuovoSubledger.id, nuovoSubledger)
+            If nuovoSubledger.attivo Then
+                elencoSubledgerAttivi.Add(nuovoSubledger.id, nuovoSubledger)
+            Else
+                elencoSubledgerInattivi.Add(nuovoSubledger.id, nuovoSubledger)
+            End If
         Catch ex As Exception
             mdlVariabili.utility.ChiudiConnessione()
             Throw New Exception("Errore inserimento nuovo subledger " & ex.Message)
@@ -147,8 +155,12 @@ Public Class Subledger
 
             ' Hashtable.Remove does nothing for a missing key, so Remove followed by Add
             ' always leaves exactly one entry for this id.
-            elencoSubledgerAttivi.Remove(tempSubledger.id)
-            elencoSubledgerAttivi.Add(tempSubledger.id, tempSubledger)
+            If elencoSubledgerInattivi.ContainsKey(tempSubledger.id) Then
+                elencoSubledgerInattivi(tempSubledger.id) = tempSubledger
+            Else
+                elencoSubledgerAttivi.Remove(tempSubledger.id)
+                elencoSubledgerAttivi.Add(tempSubledger.id, tempSubledger)
+            End If
 
         Catch ex As Exception
             mdlVariabili.utility.ChiudiConnessione()
@@ -313,7 +325,11 @@ Public Class TipiInterventiOfficina
         Try
             mdlVariabili.utility.EseguiSql(SQL)
 
-            elencoTipiInterventiAttivi.Add(nuovoTipo.id, nuovoTipo)
+            If nuovoTipo.attivo Then
+                elencoTipiInterventiAttivi.Add(nuovoTipo.id, nuovoTipo)
+            Else
+                elencoTipiInterventiInattivi.Add(nuovoTipo.id, nuovoTipo)
+            End If
 
         Catch ex As Exception
             mdlVariabili.utility.ChiudiConnessione()
@@ -339,7 +355,13 @@ Public Class TipiInterventiOfficina
 
             ' Indexer assignment adds the entry or replaces an existing one with the same id,
             ' so it never throws on a duplicate key, unlike Add.
-            elencoTipiInterventiAttivi(tempTipo.id) = tempTipo
+            If tempTipo.attivo Then
+                elencoTipiInterventiInattivi.Remove(tempTipo.id)
+                elencoTipiInterventiAttivi(tempTipo.id) = tempTipo
+            Else
+                elencoTipiInterventiAttivi.Remove(tempTipo.id)
+                elencoTipiInterventiInattivi(tempTipo.id) = tempTipo
+            End If
 
         Catch ex As Exception
             mdlVariabili.utility.ChiudiConnessione()
