@@ -31,9 +31,10 @@ Public Class Database
             comando.Connection = cn
             comando.CommandText = sql
             ret = comando.ExecuteNonQuery
-            ChiudiConnessione()
         Catch ex As Exception
             Throw New Exception("Errore esecuzione comando sql " & ex.Message)
+        Finally
+            ChiudiConnessione()
         End Try
     End Sub
 
