@@ -46,6 +46,7 @@ Public Class Materiali
         Try
             ds = dbase.LeggiDati(sql)
         Catch ex As Exception
+            dbase.ChiudiConnessione()
             Throw New Exception("Errore nella lettura dati dei materiali attivi dal database " & ex.Message)
         End Try
 
@@ -89,6 +90,8 @@ Public Class Materiali
             End While
 
         Catch ex As Exception
+            ds.Close()
+            dbase.ChiudiConnessione()
             Throw New Exception("Errore nella lettura del data reader. " & ex.Message)
         End Try
 
@@ -103,6 +106,7 @@ Public Class Materiali
         Try
             ds = dbase.LeggiDati(sql)
         Catch ex As Exception
+            dbase.ChiudiConnessione()
             Throw New Exception("Errore nella lettura dati dei materiali inattivi dal database " & ex.Message)
         End Try
 
@@ -140,6 +144,8 @@ Public Class Materiali
             End While
 
         Catch ex As Exception
+            ds.Close()
+            dbase.ChiudiConnessione()
             Throw New Exception("Errore nella lettura del data reader. " & ex.Message)
         End Try
 
