@@ -84,7 +84,8 @@ Public Class StatoPresenza
             Next
 
         Catch ex As Exception
-
+            If dt IsNot Nothing AndAlso Not dt.IsClosed Then dt.Close()
+            objDb.ChiudiConnessione()
         End Try
 
     End Sub
@@ -232,6 +233,7 @@ Public Class StatoPresenza
                 objDB.EseguiSql(strSql)
             Catch ex As Exception
                 log.LogErrore("StatoPresenza", "SalvaDati", ex.Message)
+                idRecordPresenza = -1
             End Try
         Else 'idRecord <> -1 lo utilizzo per l'aggiornamento...
             strSql = "update presenza set stato = " & arrStatiPresenza(cmbStato.SelectedIndex).id
@@ -254,6 +256,7 @@ Public Class StatoPresenza
             strSql = "delete from presenza where id = " & idRecordPresenza
             Try
                 objDB.EseguiSql(strSql)
+                idRecordPresenza = -1
             Catch ex As Exception
                 log.LogErrore("StatoPresenza", "EliminaControllo", ex.Message)
             End Try
