@@ -19,23 +19,18 @@ Public Class frmSceltaMateriale
 
     Private Sub VisualizzaDati()
         lstMateriali.Items.Clear()
-        ' A material matching several ticked boxes is listed once per match, so a description can
-        ' appear more than once.
+        ' A material matching several ticked boxes is listed once, on its first match.
         For Each m As Materiali.materiale In elencoMateriali
 
             If m.preparazione And chkPreparazione.Checked Then
                 lstMateriali.Items.Add(m.descrizione)
-            End If
-            If m.coltivazione And chkColtivazione.Checked Then
+            ElseIf m.coltivazione And chkColtivazione.Checked Then
                 lstMateriali.Items.Add(m.descrizione)
-            End If
-            If m.manutenzione And chkManutenzione.Checked Then
+            ElseIf m.manutenzione And chkManutenzione.Checked Then
                 lstMateriali.Items.Add(m.descrizione)
-            End If
-            If m.ripiena And chkRipiena.Checked Then
+            ElseIf m.ripiena And chkRipiena.Checked Then
                 lstMateriali.Items.Add(m.descrizione)
-            End If
-            If m.officina And chkOfficina.Checked Then
+            ElseIf m.officina And chkOfficina.Checked Then
                 lstMateriali.Items.Add(m.descrizione)
             End If
         Next
