@@ -12,6 +12,7 @@ Public Class lavoroOperai
     Private log As New Logger
     Private inc As Double
     Private controlloOfficina As Boolean
+    Private erroreOfficina As Boolean
 
     Dim datiOreOperaiOfficina As New MireRen.OreOperaiOfficina
     ''' <summary>
@@ -197,6 +198,8 @@ Public Class lavoroOperai
             dettagli.ore = RestituisciOre()
             datiOreOperaiOfficina.InserisciOreOperaiOfficina(dettagli)
         Catch ex As Exception
+            idRecord = -1
+            erroreOfficina = True
             MsgBox("Errore salvataggio ore operai! " & ex.Message, MsgBoxStyle.Critical, "Errore")
             log.LogErrore("lavoroOperai", "InserisciDatiOfficina", "Errore salvataggio ore operai! " & ex.Message)
         End Try
@@ -212,6 +215,7 @@ Public Class lavoroOperai
             dettagli.ore = RestituisciOre()
             datiOreOperaiOfficina.ModificaOreOperaiOfficina(dettagli)
         Catch ex As Exception
+            erroreOfficina = True
             MsgBox("Errore salvataggio ore operai! " & ex.Message, MsgBoxStyle.Critical, "Errore")
             log.LogErrore("lavoroOperai", "InserisciDatiOfficina", "Errore salvataggio ore operai! " & ex.Message)
         End Try
@@ -254,6 +258,7 @@ Public Class lavoroOperai
             Return idRecord
         Catch ex As Exception
             log.LogErrore("lavoroOperai", "InserimentoDati", "Errore esecuzione sql")
+            idRecord = -1
             Return -1
         End Try
     End Function
@@ -282,11 +287,16 @@ Public Class lavoroOperai
             If cmbOre.SelectedIndex = -1 Then
                 Return -2
             Else
+                erroreOfficina = False
                 If idRecord = -1 Then 'inserimento
                     InserisciDatiOfficina()
                 Else 'aggiornamento
                     AggiornaDatiOfficina()
                 End If
+                If erroreOfficina Then Return -1
+                ' Zero hours write nothing, and that is no error.
+                If idRecord = -1 Then Return 0
+                Return idRecord
             End If
 
         Else
