@@ -48,37 +48,38 @@ Module mdlFunzioni
         ' Builds a four-digit year followed by month and day, each padded to two digits, then,
         ' unless soloData is set, a space and hh:mm:ss in 24-hour form. For example, month 3
         ' becomes 03.
+        Dim adesso As Date = Now()
         RestituisciData = ""
-        RestituisciData = RestituisciData & Now().Year.ToString
-        If Len(Now().Month.ToString) = 1 Then
+        RestituisciData = RestituisciData & adesso.Year.ToString
+        If Len(adesso.Month.ToString) = 1 Then
             RestituisciData = RestituisciData & "0"
         End If
-        RestituisciData = RestituisciData & Now().Month.ToString
-        If Len(Now().Day.ToString) = 1 Then
+        RestituisciData = RestituisciData & adesso.Month.ToString
+        If Len(adesso.Day.ToString) = 1 Then
             ' Appending the number 0 converts it to "0", giving the same padding as the other
             ' fields.
             RestituisciData = RestituisciData & 0
         End If
-        RestituisciData = RestituisciData & Now().Day.ToString
+        RestituisciData = RestituisciData & adesso.Day.ToString
         ' With soloData the result ends at the 8-character date part.
         If soloData Then Exit Function
 
         RestituisciData = RestituisciData & " "
 
-        If Len(Now().Hour.ToString) = 1 Then
+        If Len(adesso.Hour.ToString) = 1 Then
             RestituisciData = RestituisciData & "0"
         End If
-        RestituisciData = RestituisciData & Now().Hour.ToString
+        RestituisciData = RestituisciData & adesso.Hour.ToString
         RestituisciData = RestituisciData & ":"
-        If Len(Now().Minute.ToString) = 1 Then
+        If Len(adesso.Minute.ToString) = 1 Then
             RestituisciData = RestituisciData & "0"
         End If
-        RestituisciData = RestituisciData & Now().Minute.ToString
+        RestituisciData = RestituisciData & adesso.Minute.ToString
         RestituisciData = RestituisciData & ":"
-        If Len(Now().Second.ToString) = 1 Then
+        If Len(adesso.Second.ToString) = 1 Then
             RestituisciData = RestituisciData & "0"
         End If
-        RestituisciData = RestituisciData & Now().Second.ToString
+        RestituisciData = RestituisciData & adesso.Second.ToString
 
     End Function
 
