@@ -119,6 +119,7 @@ Public Class ripiena
             Return idRecord
         Catch ex As Exception
 
+            idRecord = -1
 
             Return -1
 
