@@ -76,6 +76,7 @@ Public Class utilizzoEsplosivo
             mioDatabase.EseguiSql(mioSql)
             Return Me.idRecord
         Catch ex As Exception
+            Me.idRecord = -1
             Return -1
         End Try
     End Function
