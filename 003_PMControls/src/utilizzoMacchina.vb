@@ -131,6 +131,7 @@ Public Class utilizzoMacchina
             result = Me.idRecord
         Catch ex As Exception
             result = -1
+            Me.idRecord = -1
         End Try
 
         Return result
