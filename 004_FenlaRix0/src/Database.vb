@@ -28,6 +28,8 @@ Public Class Database
             ChiudiConnessione()
         Catch ex As Exception
             Throw New Exception("Errore esecuzione comando sql " & ex.Message())
+        Finally
+            ChiudiConnessione()
         End Try
     End Sub
     ''' <summary>
@@ -57,6 +59,7 @@ Public Class Database
         ConnString = "Data Source=" & host & "\" & istanza & "; User ID=" & utente & ";Password=" & password & ";Persist Security Info=True;Initial Catalog=PM"
         ' The connection must be closed here, because SqlConnection rejects a new connection
         ' string while open.
+        ChiudiConnessione()
         cn.ConnectionString = ConnString
         ' The shared libraries are re-pointed so they follow the new server too.
         ImpostazioniLinqDAL()
