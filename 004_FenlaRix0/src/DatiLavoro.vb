@@ -225,6 +225,7 @@ Public Class DatiLavoro
     Private Sub cmbCantieri_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCantieri.SelectedIndexChanged
         ' The selected index is used directly in datiCantieri, which relies on both being filled
         ' in the same order.
+        If cmbCantieri.SelectedIndex = -1 Then Exit Sub
         Dim cantiere As datiCantiere = datiCantieri(cmbCantieri.SelectedIndex)
 
         descrizioneCantiere = cantiere.descrizione
@@ -234,6 +235,7 @@ Public Class DatiLavoro
 
     Private Sub cmbLavori_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLavori.SelectedIndexChanged
         ' The index into datiLavori follows the combo order, as in CaricaLavori.
+        If cmbLavori.SelectedIndex = -1 Then Exit Sub
         Dim lavoro As datiTipoLavoro = datiLavori(cmbLavori.SelectedIndex)
 
         descrizioneLavoro = lavoro.descrizione
@@ -368,7 +370,7 @@ Public Class DatiLavoro
                 frmOreOperai.WindowState = FormWindowState.Maximized
                 Me.Hide()
             Catch ex As Exception
-                log.LogErrore("DatiLavoro", "cmdAvanti_Click", "Errore inserimento dati rapportino")
+                log.LogErrore("DatiLavoro", "cmdAvanti_Click", "Errore inserimento dati rapportino: " & ex.Message)
             End Try
 
         End If
