@@ -46,6 +46,7 @@ Public Class Materiali
         Try
             dr = db.LeggiDati(sql)
         Catch ex As Exception
+            db.ChiudiConnessione()
             Throw New Exception("Errore nella lettura dati dei materiali attivi dal database " & ex.Message)
         End Try
 
@@ -90,6 +91,8 @@ Public Class Materiali
                 elencoMaterialiAttivi.Add(tempMateriale)
             End While
         Catch ex As Exception
+            dr.Close()
+            db.ChiudiConnessione()
             Throw New Exception("Errore nella lettura del data reader. " & ex.Message)
         End Try
 
@@ -104,6 +107,7 @@ Public Class Materiali
         Try
             dr = db.LeggiDati(sql)
         Catch ex As Exception
+            db.ChiudiConnessione()
             Throw New Exception("Errore nella lettura dati dei materiali inattivi dal database " & ex.Message)
         End Try
 
@@ -141,6 +145,8 @@ Public Class Materiali
                 elencoMaterialiInattivi.Add(tempMateriale)
             End While
         Catch ex As Exception
+            dr.Close()
+            db.ChiudiConnessione()
             Throw New Exception("Errore nella lettura del data reader. " & ex.Message)
         End Try
 
