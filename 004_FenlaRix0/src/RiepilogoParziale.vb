@@ -116,7 +116,7 @@ Public Class RiepilogoParziale
         'Sorgente del dato
         bs = New BindingSource(ds, "dati_pale")
         grdPale.DataSource = bs
-        For I As Integer = 0 To 5
+        For I As Integer = 0 To 6
             grdPale.Columns(I).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
         Next
         DB.ChiudiConnessione()
