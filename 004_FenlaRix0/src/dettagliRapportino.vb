@@ -61,8 +61,8 @@ Public Class DettagliRapportino
             ' The id must be stored before RicaricaDati, and RicaricaDati must run before the
             ' Carica methods, because they all read the rapportino field it fills.
             _idRapportino = value
-            ' If loading fails, rapportino keeps its previous value (Nothing on first use), and
-            ' each section below then shows its own error message.
+            ' If loading fails, rapportino is set to Nothing, and each section below then shows
+            ' its own error message.
             RicaricaDati()
 
             CaricaOperai()
@@ -86,6 +86,7 @@ Public Class DettagliRapportino
             produzioneDataContext = LinqDALGlobals.Instance.GetNewProduzioneDataContext()
             rapportino = repository.GetRapportinoById(produzioneDataContext, _idRapportino)
         Catch ex As Exception
+            rapportino = Nothing
             MessageBox.Show("Errore caricamento dati rapportino", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
