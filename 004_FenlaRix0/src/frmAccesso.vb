@@ -147,6 +147,8 @@ Public Class frmAccesso
             db.ChiudiConnessione()
 
         Catch ex As Exception
+            If (dr IsNot Nothing AndAlso Not dr.IsClosed) Then dr.Close()
+            db.ChiudiConnessione()
             log.LogErrore("frmAccesso", "PresenzaCapoturno", ex.Message)
         End Try
 
@@ -197,7 +199,7 @@ Public Class frmAccesso
 
         db.ApriConnessione()
         dr = db.LeggiDati(sql)
-        If (dr Is Nothing = True Or dr.HasRows = False) Then
+        If (dr Is Nothing = True OrElse dr.HasRows = False) Then
             db.ChiudiConnessione()
             sql = "insert into BloccoInserimento values ('" & RestituisciData(selData.Value, False)
             sql = sql & "', " & dt.id
