@@ -23,6 +23,11 @@ Public Class frmMenuProduzione
         tmrCheckOperai.Interval = 5000
         tmrCheckOperai.Start()
     End Sub
+
+    Private Sub frmMenuProduzione_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        tmrCheckOperai.Stop()
+        tmrCheckOperai.Dispose()
+    End Sub
     ''' <summary>
     ''' Runs every 5 seconds and once from Shown. The warning is visible only when at least one row
     ''' matches. Any exception hides it, the same as when no rows are found.
