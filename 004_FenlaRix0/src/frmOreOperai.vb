@@ -22,6 +22,7 @@ Public Class frmOreOperai
             ctrl = New PMControls.lavoroOperai(opera.id, rapportino.data)
             AddHandler ctrl.ControlloEliminato, AddressOf EliminaControllo
             grdOperai.Controls.Add(ctrl)
+            numeroControlli += 1
         Next
         RefreshOperai()
         ' In edit mode, confirming returns to the report details and closes this form instead of
@@ -100,7 +101,6 @@ Public Class frmOreOperai
     End Sub
     Private Sub frmOreOperai_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         RefreshOperai()
-        numeroControlli = 0
         RefreshTitolo()
     End Sub
 
@@ -123,6 +123,8 @@ Public Class frmOreOperai
     End Sub
     Private Sub EliminaControllo(ByVal sender As PMControls.lavoroOperai, ByVal matricola As String)
         grdOperai.Controls.Remove(sender)
+        RemoveHandler sender.ControlloEliminato, AddressOf EliminaControllo
+        sender.Dispose()
         numeroControlli -= 1
         ' Taking the worker off the added list lets the refresh offer them again.
         datiInseriti.Remove(matricola)
