@@ -58,6 +58,7 @@ Public Class frmRiepilogoAnomaliePresenze
 
                 Dim anomalia = db.anomalie_presenze_operai.FirstOrDefault(Function(x) x.Id = id)
 
+                If anomalia Is Nothing Then Continue For
                 db.anomalie_presenze_operai.DeleteObject(anomalia)
                 ' Each deletion is saved on its own, so rows deleted before a failure stay
                 ' deleted.
@@ -87,14 +88,16 @@ Public Class frmRiepilogoAnomaliePresenze
         ' The grid is grown so every row is drawn into the bitmap, then restored at the original
         ' height.
         grdAnomalie.Height = grdAnomalie.RowCount * grdAnomalie.RowTemplate.Height + grdAnomalie.ColumnHeadersHeight
+        If bitmap IsNot Nothing Then bitmap.Dispose()
         bitmap = New Bitmap(grdAnomalie.Width, grdAnomalie.Height)
         grdAnomalie.DrawToBitmap(bitmap, New Rectangle(0, 0, grdAnomalie.Width, grdAnomalie.Height))
         grdAnomalie.Height = height
 
-        Dim ppd As New PrintPreviewDialog()
-        ppd.Document = PrintDocument1
-        ppd.PrintPreviewControl.Zoom = 1
-        ppd.ShowDialog()
+        Using ppd As New PrintPreviewDialog()
+            ppd.Document = PrintDocument1
+            ppd.PrintPreviewControl.Zoom = 1
+            ppd.ShowDialog()
+        End Using
     End Sub
 
     Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDocument1.PrintPage
