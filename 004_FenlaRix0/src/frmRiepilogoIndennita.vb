@@ -41,7 +41,8 @@ Public Class frmRiepilogoIndennita
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim h As Integer = grdIndennita.Height
         ' The grid is stretched to fit every row so the bitmap captures them all, then restored.
-        grdIndennita.Height = grdIndennita.RowCount * grdIndennita.RowTemplate.Height
+        grdIndennita.Height = grdIndennita.ColumnHeadersHeight + grdIndennita.RowCount * grdIndennita.RowTemplate.Height
+        If bitmap IsNot Nothing Then bitmap.Dispose()
         bitmap = New Bitmap(grdIndennita.Width, grdIndennita.Height)
         grdIndennita.DrawToBitmap(bitmap, New Rectangle(0, 0, grdIndennita.Width, grdIndennita.Height))
         grdIndennita.Height = h
@@ -50,6 +51,7 @@ Public Class frmRiepilogoIndennita
         ppvPreview.Document = PrintDocument1
         ppvPreview.PrintPreviewControl.Zoom = 1
         ppvPreview.ShowDialog()
+        ppvPreview.Dispose()
     End Sub
 
     Private Sub PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
