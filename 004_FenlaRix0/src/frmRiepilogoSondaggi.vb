@@ -54,7 +54,7 @@ Public Class frmRiepilogoSondaggi
       For Each r As DataGridViewRow In Me.grdSondaggi.SelectedRows
         Dim idsondaggio As Integer = r.Cells(0).Value
         Dim sondaggio As DAL.Model.sondaggi = Me.db.sondaggi.FirstOrDefault(Function(x) x.id = idsondaggio)
-        Me.db.sondaggi.DeleteObject(sondaggio)
+        If sondaggio IsNot Nothing Then Me.db.sondaggi.DeleteObject(sondaggio)
         ' Changes are saved after each row, so if a later row fails, the earlier deletions are
         ' already committed.
         Me.db.SaveChanges()
