@@ -23,12 +23,14 @@ Public Class frmSceltaMateriale
             End If
         Next
         ' Setting Checked in code does not raise Click, so the list is rebuilt here.
+        lstMateriali.Items.Clear()
         VisualizzaDati()
     End Sub
 #End Region
 
 #Region "Metodi Privati"
     Private Sub VisualizzaDati()
+        Dim spuntati As New ArrayList(lstMateriali.CheckedItems)
         lstMateriali.Items.Clear()
         Dim materiale As New Materiali.materiale
         For Each materiale In elencoMateriali
@@ -53,6 +55,9 @@ Public Class frmSceltaMateriale
                     End If
                 End If
             End If
+        Next
+        For i As Integer = 0 To lstMateriali.Items.Count - 1
+            lstMateriali.SetItemChecked(i, spuntati.Contains(lstMateriali.Items(i)))
         Next
     End Sub
 #End Region
