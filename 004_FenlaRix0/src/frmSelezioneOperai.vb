@@ -21,6 +21,9 @@ Public Class frmSelezioneOperai
         layoutPagina.RowCount = 5
         columnsStyle.SizeType = SizeType.Percent
         columnsStyle.Width = Int(100 / layoutPagina.ColumnCount)
+        For indiceColonna As Integer = 1 To layoutPagina.ColumnCount
+            layoutPagina.ColumnStyles.Add(New ColumnStyle(columnsStyle.SizeType, columnsStyle.Width))
+        Next
         newPage.Controls.Add(layoutPagina)
         ElencoOperai.TabPages.Add(newPage)
     End Sub
