@@ -97,10 +97,11 @@ Public Class frmSondaggi
     End Function
 
     Private Sub cmdInserisci_Click(sender As Object, e As EventArgs) Handles cmdInserisci.Click
+        Dim nuovoSondaggio As Model.sondaggi = Nothing
         Try
             If VerificaDati() = False Then Exit Sub
 
-            Dim nuovoSondaggio As New Model.sondaggi
+            nuovoSondaggio = New Model.sondaggi
             ' Same parallel-list rule: the site is taken by position from elencoCantieri.
             nuovoSondaggio.cantiere1 = elencoCantieri.Item(cmbCantiere.SelectedIndex)
             nuovoSondaggio.nome = txtNome.Text
@@ -124,6 +125,9 @@ Public Class frmSondaggi
             dtpFineForo.Value = Date.Now.Date
 
         Catch ex As Exception
+            If nuovoSondaggio IsNot Nothing AndAlso nuovoSondaggio.EntityState <> EntityState.Detached Then
+                db.Detach(nuovoSondaggio)
+            End If
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Errore inserimento sondaggi")
         End Try
     End Sub
