@@ -80,36 +80,37 @@ Module mdlFunzioni
     ''' </summary>
     Public Function RestituisciData(Optional ByVal soloData As Boolean = False) As String
         Dim risultato As String
+        Dim adesso As Date = Now
         risultato = ""
-        risultato = risultato & Now.Year.ToString
-        If Len(Now.Month.ToString) = 1 Then
+        risultato = risultato & adesso.Year.ToString
+        If Len(adesso.Month.ToString) = 1 Then
             risultato = risultato & "0"
         End If
-        risultato = risultato & Now.Month.ToString
-        If Len(Now.Day.ToString) = 1 Then
+        risultato = risultato & adesso.Month.ToString
+        If Len(adesso.Day.ToString) = 1 Then
             ' The integer 0 is concatenated as the text "0", the same as the other paddings.
             risultato = risultato & 0
         End If
-        risultato = risultato & Now.Day.ToString
+        risultato = risultato & adesso.Day.ToString
 
         If soloData Then Return risultato
 
         risultato = risultato & " "
 
-        If Len(Now.Hour.ToString) = 1 Then
+        If Len(adesso.Hour.ToString) = 1 Then
             risultato = risultato & "0"
         End If
-        risultato = risultato & Now.Hour.ToString
+        risultato = risultato & adesso.Hour.ToString
         risultato = risultato & ":"
-        If Len(Now.Minute.ToString) = 1 Then
+        If Len(adesso.Minute.ToString) = 1 Then
             risultato = risultato & "0"
         End If
-        risultato = risultato & Now.Minute.ToString
+        risultato = risultato & adesso.Minute.ToString
         risultato = risultato & ":"
-        If Len(Now.Second.ToString) = 1 Then
+        If Len(adesso.Second.ToString) = 1 Then
             risultato = risultato & "0"
         End If
-        risultato = risultato & Now.Second.ToString
+        risultato = risultato & adesso.Second.ToString
 
         Return risultato
     End Function
