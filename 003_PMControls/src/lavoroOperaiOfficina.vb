@@ -20,6 +20,7 @@ Public Class lavoroOperaiOfficina
     Dim log As New Logger               'logger
     Dim inc As Double                   'variabile incrementale
     Dim controlloOfficina As Boolean
+    Dim erroreOfficina As Boolean
     Dim datiOreOperaiOfficina As New OreOperaiOfficina
     Public Event ControlloEliminato(sender As lavoroOperaiOfficina, matricola As String)
 
@@ -209,6 +210,8 @@ Public Class lavoroOperaiOfficina
             record.ore = RestituisciOre()
             datiOreOperaiOfficina.InserisciOreOperaiOfficina(record)
         Catch ex As Exception
+            idRecord = -1
+            erroreOfficina = True
             MsgBox("Errore salvataggio ore operai! " & ex.Message, MsgBoxStyle.Critical, "Errore")
             log.LogErrore("lavoroOperai", "InserisciDatiOfficina", "Errore salvataggio ore operai! " & ex.Message)
         End Try
@@ -227,6 +230,7 @@ Public Class lavoroOperaiOfficina
             record.ore = RestituisciOre()
             datiOreOperaiOfficina.ModificaOreOperaiOfficina(record)
         Catch ex As Exception
+            erroreOfficina = True
             MsgBox("Errore salvataggio ore operai! " & ex.Message, MsgBoxStyle.Critical, "Errore")
             log.LogErrore("lavoroOperai", "InserisciDatiOfficina", "Errore salvataggio ore operai! " & ex.Message)
         End Try
@@ -272,6 +276,7 @@ Public Class lavoroOperaiOfficina
             Return idRecord
         Catch ex As Exception
             log.LogErrore("lavoroOperai", "InserimentoDati", "Errore esecuzione sql")
+            idRecord = -1
             Return -1
         End Try
     End Function
@@ -310,11 +315,14 @@ Public Class lavoroOperaiOfficina
                 Return -2
             End If
             'scrive dati sul database officina
+            erroreOfficina = False
             If idRecord = -1 Then
                 InserisciDatiOfficina()
             Else
                 AggiornaDatiOfficina()
             End If
+            If erroreOfficina Then Return -1
+            Return idRecord
         Else
             If nudOre.Value = 0 Then
                 Return -2

@@ -50,6 +50,7 @@ Public Class utilizzoMateriale
         Catch ex As Exception
             ' -1 is the failure value for every save path. The general insert returns the new id
             ' on success, but the workshop paths return 0, so callers should test only for -1.
+            idRecord = -1
             Return -1
         End Try
 
@@ -105,6 +106,7 @@ Public Class utilizzoMateriale
             datiUtilizzoMateriale.InserisciConsumo(record)
             Return 0
         Catch ex As Exception
+            idRecord = -1
             Return -1
         End Try
 

@@ -286,6 +286,7 @@ Public Class utilizzoPala
             retVal = idRecord
         Catch ex As Exception
             log.LogErrore("utilizzoPala", "InserisciDati", "Errore salvataggio dati pala")
+            idRecord = -1
             retVal = -1
         End Try
         Return retVal
