@@ -320,6 +320,8 @@ Public Class Macchine
 
         Try
             utility.EseguiSql(cmd)
+            If tempMacchina.attiva Then elencoMacchineInattive.Remove(tempMacchina.id)
+            If Not tempMacchina.attiva Then elencoMacchineAttive.Remove(tempMacchina.id)
             ' Assigning through Item adds the key when it is missing and replaces the entry
             ' otherwise.
             If tempMacchina.attiva Then elencoMacchineAttive.Item(tempMacchina.id) = tempMacchina
