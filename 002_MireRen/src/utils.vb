@@ -223,25 +223,26 @@ Public Class utils
     'tra 00 e 23
     Function RestituisciData(Optional ByVal soloData As Boolean = False) As String
         Dim returnstring As String = ""
-        returnstring &= Now.Year.ToString
-        If Len(Now.Month.ToString) = 1 Then returnstring &= "0"
-        returnstring &= Now.Month.ToString
+        Dim adesso As Date = Now
+        returnstring &= adesso.Year.ToString
+        If Len(adesso.Month.ToString) = 1 Then returnstring &= "0"
+        returnstring &= adesso.Month.ToString
 
         ' Appending the integer 0 adds the character "0", so day 5 becomes "05".
-        If Len(Now.Day.ToString) = 1 Then returnstring &= 0
-        returnstring &= Now.Day.ToString
+        If Len(adesso.Day.ToString) = 1 Then returnstring &= 0
+        returnstring &= adesso.Day.ToString
         If soloData Then
             Return returnstring
         Else
             returnstring &= " "
-            If Len(Now.Hour.ToString) = 1 Then returnstring &= "0"
-            returnstring &= Now.Hour.ToString
+            If Len(adesso.Hour.ToString) = 1 Then returnstring &= "0"
+            returnstring &= adesso.Hour.ToString
             returnstring &= ":"
-            If Len(Now.Minute.ToString) = 1 Then returnstring &= "0"
-            returnstring &= Now.Minute.ToString
+            If Len(adesso.Minute.ToString) = 1 Then returnstring &= "0"
+            returnstring &= adesso.Minute.ToString
             returnstring &= ":"
-            If Len(Now.Second.ToString) = 1 Then returnstring &= "0"
-            returnstring &= Now.Second.ToString
+            If Len(adesso.Second.ToString) = 1 Then returnstring &= "0"
+            returnstring &= adesso.Second.ToString
 
             Return returnstring
         End If
