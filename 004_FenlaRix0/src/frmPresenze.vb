@@ -29,6 +29,9 @@ Public Class frmPresenze
         nuovaGriglia.RowCount = 2
         nuovoStile.SizeType = SizeType.Percent
         nuovoStile.Width = Int(100.0 / nuovaGriglia.ColumnCount)
+        For indiceColonna As Integer = 1 To nuovaGriglia.ColumnCount
+            nuovaGriglia.ColumnStyles.Add(New ColumnStyle(nuovoStile.SizeType, nuovoStile.Width))
+        Next
         x.Controls.Add(nuovaGriglia)
         Me.TabellaPresenze.TabPages.Add(x)
     End Sub
