@@ -44,10 +44,11 @@ Public Class frmAnomaliePresenze
     End Function
 
     Private Sub cmdInserisci_Click(sender As Object, e As EventArgs) Handles cmdInserisci.Click
+        Dim anomalia As EVNODOR.Controls.DAL.Model.anomalie_presenze_operai = Nothing
         Try
             If VerificaDati() Then
                 ' The anomaly is stored for the entry date, with the shift leader who communicates it.
-                Dim anomalia As New EVNODOR.Controls.DAL.Model.anomalie_presenze_operai
+                anomalia = New EVNODOR.Controls.DAL.Model.anomalie_presenze_operai
                 anomalia.Matricola = elencoOperai.Item(cmbOperaio.SelectedIndex).matricola
                 anomalia.Data = DataInserimento.Date
                 anomalia.TipoVariazione = cmbTipoVariazione.Text
@@ -59,6 +60,9 @@ Public Class frmAnomaliePresenze
                 ApriRiepilogo()
             End If
         Catch ex As Exception
+            If anomalia IsNot Nothing AndAlso anomalia.EntityState <> EntityState.Detached Then
+                db.Detach(anomalia)
+            End If
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Errore")
         End Try
     End Sub
