@@ -106,6 +106,8 @@ Public Class TotaliTests
         Assert.Equal({0.0, 0.0, 1000.0}, Litri(30, 40, 30, 40))
         ' Both past the first threshold: 10% to the ramps, 10% of the rest to backfill.
         Assert.Equal({100.0, 90.0, 810.0}, Litri(10, 100, 10, 100))
+        ' Exactly at the first threshold counts as reaching it.
+        Assert.Equal({100.0, 90.0, 810.0}, Litri(20, 100, 24, 100))
         ' Both past the second threshold: 20% to the ramps, 50% of the rest to backfill.
         Assert.Equal({200.0, 400.0, 400.0}, Litri(10, 20, 10, 24))
     End Sub
