@@ -65,7 +65,8 @@ Public Class InserimentoRapportiniTests
 
     ''' <summary>
     ''' Going back from the attendance and deselecting two workers whose cards stand side by side
-    ''' removes both cards; a worker left without a state stops the save; then each state is written.
+    ''' removes both cards; a worker left without a state stops the save; then each state is written,
+    ''' also the one of a worker whose row was deleted and whose state was chosen again.
     ''' </summary>
     <Fact>
     Public Sub PresenzeScriveLoStatoDiOgniOperaio()
@@ -92,9 +93,15 @@ Public Class InserimentoRapportiniTests
             Assert.EndsWith("|Dettagli non specificati per " & p.Leggi(Function() scheda.GetNominativo), p.Messaggi(0))
             Assert.Equal({"10"}, TestDb.Righe("select matricola from presenza"))
 
-            p.Esegui(Sub() scheda.cmbStato.SelectedIndex = 2)
+            ' The shift leader's row, written at login, is deleted and his state chosen again.
+            p.Esegui(Sub()
+                         scheda.cmbStato.SelectedIndex = 2
+                         Dim capoturno = Schede(Of StatoPresenza)(Forms.frmPresenze.TabellaPresenze).Single(Function(s) s.GetMatricola = "10")
+                         capoturno.cmdElimina.PerformClick()
+                         capoturno.cmbStato.SelectedIndex = 2
+                     End Sub)
             Premi(Of frmMenuProduzione)(p, Function() Forms.frmPresenze.cmdAvanti)
-            Assert.Equal({"10|0|1|8", resta & "|3|1|0"}, TestDb.Righe("select matricola, stato, turno, ore_tot from presenza order by matricola"))
+            Assert.Equal({"10|3|1|0", resta & "|3|1|0"}, TestDb.Righe("select matricola, stato, turno, ore_tot from presenza order by matricola"))
             Assert.Empty(p.Errori)
         End Using
     End Sub

@@ -141,6 +141,28 @@ Public Class ModificaEStampaRapportiniTests
     End Sub
 
     ''' <summary>
+    ''' A report that already holds six workers opens for editing with them counted, so a seventh
+    ''' card cannot be added.
+    ''' </summary>
+    <Fact>
+    Public Sub ModificaPersonaleContaGliOperaiDelRapportino()
+        NelMenu(Sub(p)
+                    Rapportino(1, 1, 1)
+                    For id = 1 To 6
+                        TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (@p0, @p1, 51, @p2, 1, 1, 85)", id, Giorno, CStr(11 + id Mod 3))
+                    Next
+                    ApriDettagli(p, 0)
+                    p.Esegui(Sub()
+                                 Forms.DettagliRapportino.cmdModificaPersonale.PerformClick()
+                                 Forms.frmOreOperai.cmbOperai.SelectedIndex = 0
+                                 Forms.frmOreOperai.cmdAggiungi.PerformClick()
+                                 Assert.Equal(6, Schede(Of lavoroOperai)(Forms.frmOreOperai).Count)
+                             End Sub)
+                    Assert.Equal({"Già inseriti 6 operai|Numero massimo di operai inseribili raggiunto"}, p.Messaggi)
+                End Sub)
+    End Sub
+
+    ''' <summary>
     ''' A loader whose grey, doc and sterile counts are 0 opens for editing with those counts at 0,
     ''' so CONFERMA E PROCEDI computes its production and returns to the details; the counts stay 0.
     ''' </summary>
