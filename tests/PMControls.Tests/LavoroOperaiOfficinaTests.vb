@@ -67,8 +67,12 @@ Public Class LavoroOperaiOfficinaTests
             scheda.nudOre.Value = 2D
             Assert.Equal(-1, scheda.SalvaDati())
             Assert.Equal({"Errore|lavoroOperai - InserimentoDati - Errore esecuzione sql"}, ospite.Messaggi)
+            Assert.Empty(Righe("select id from cdc_operai"))
+            ' Once the report exists, saving again writes the row.
+            TestDb.Esegui("update rapportino set id = 99 where id = 5")
+            Assert.Equal(1, scheda.SalvaDati())
         End Using
-        Assert.Empty(Righe("select id from cdc_operai"))
+        Assert.Equal({"1|99"}, Righe("select id, rapportino from cdc_operai"))
     End Sub
 
 End Class
