@@ -222,30 +222,7 @@ Public Class utils
     'scrive una stringa data piu ora  nel formato YYYYMMDD HH:DD:SS  dove HH è compreso
     'tra 00 e 23
     Function RestituisciData(Optional ByVal soloData As Boolean = False) As String
-        Dim returnstring As String = ""
-        Dim adesso As Date = Now
-        returnstring &= adesso.Year.ToString
-        If Len(adesso.Month.ToString) = 1 Then returnstring &= "0"
-        returnstring &= adesso.Month.ToString
-
-        ' Appending the integer 0 adds the character "0", so day 5 becomes "05".
-        If Len(adesso.Day.ToString) = 1 Then returnstring &= 0
-        returnstring &= adesso.Day.ToString
-        If soloData Then
-            Return returnstring
-        Else
-            returnstring &= " "
-            If Len(adesso.Hour.ToString) = 1 Then returnstring &= "0"
-            returnstring &= adesso.Hour.ToString
-            returnstring &= ":"
-            If Len(adesso.Minute.ToString) = 1 Then returnstring &= "0"
-            returnstring &= adesso.Minute.ToString
-            returnstring &= ":"
-            If Len(adesso.Second.ToString) = 1 Then returnstring &= "0"
-            returnstring &= adesso.Second.ToString
-
-            Return returnstring
-        End If
+        Return RestituisciData(Now, soloData)
     End Function
 
     ''' <summary>

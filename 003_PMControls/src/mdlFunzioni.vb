@@ -48,39 +48,7 @@ Module mdlFunzioni
         ' Builds a four-digit year followed by month and day, each padded to two digits, then,
         ' unless soloData is set, a space and hh:mm:ss in 24-hour form. For example, month 3
         ' becomes 03.
-        Dim adesso As Date = Now()
-        RestituisciData = ""
-        RestituisciData = RestituisciData & adesso.Year.ToString
-        If Len(adesso.Month.ToString) = 1 Then
-            RestituisciData = RestituisciData & "0"
-        End If
-        RestituisciData = RestituisciData & adesso.Month.ToString
-        If Len(adesso.Day.ToString) = 1 Then
-            ' Appending the number 0 converts it to "0", giving the same padding as the other
-            ' fields.
-            RestituisciData = RestituisciData & 0
-        End If
-        RestituisciData = RestituisciData & adesso.Day.ToString
-        ' With soloData the result ends at the 8-character date part.
-        If soloData Then Exit Function
-
-        RestituisciData = RestituisciData & " "
-
-        If Len(adesso.Hour.ToString) = 1 Then
-            RestituisciData = RestituisciData & "0"
-        End If
-        RestituisciData = RestituisciData & adesso.Hour.ToString
-        RestituisciData = RestituisciData & ":"
-        If Len(adesso.Minute.ToString) = 1 Then
-            RestituisciData = RestituisciData & "0"
-        End If
-        RestituisciData = RestituisciData & adesso.Minute.ToString
-        RestituisciData = RestituisciData & ":"
-        If Len(adesso.Second.ToString) = 1 Then
-            RestituisciData = RestituisciData & "0"
-        End If
-        RestituisciData = RestituisciData & adesso.Second.ToString
-
+        Return RestituisciData(Now, soloData)
     End Function
 
     ''' <summary>

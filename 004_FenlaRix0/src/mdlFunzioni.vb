@@ -79,40 +79,7 @@ Module mdlFunzioni
     ''' 03, 05 and 09. The fixed width keeps string order equal to time order for four-digit years.
     ''' </summary>
     Public Function RestituisciData(Optional ByVal soloData As Boolean = False) As String
-        Dim risultato As String
-        Dim adesso As Date = Now
-        risultato = ""
-        risultato = risultato & adesso.Year.ToString
-        If Len(adesso.Month.ToString) = 1 Then
-            risultato = risultato & "0"
-        End If
-        risultato = risultato & adesso.Month.ToString
-        If Len(adesso.Day.ToString) = 1 Then
-            ' The integer 0 is concatenated as the text "0", the same as the other paddings.
-            risultato = risultato & 0
-        End If
-        risultato = risultato & adesso.Day.ToString
-
-        If soloData Then Return risultato
-
-        risultato = risultato & " "
-
-        If Len(adesso.Hour.ToString) = 1 Then
-            risultato = risultato & "0"
-        End If
-        risultato = risultato & adesso.Hour.ToString
-        risultato = risultato & ":"
-        If Len(adesso.Minute.ToString) = 1 Then
-            risultato = risultato & "0"
-        End If
-        risultato = risultato & adesso.Minute.ToString
-        risultato = risultato & ":"
-        If Len(adesso.Second.ToString) = 1 Then
-            risultato = risultato & "0"
-        End If
-        risultato = risultato & adesso.Second.ToString
-
-        Return risultato
+        Return RestituisciData(Now, soloData)
     End Function
     ''' <summary>
     ''' Uses the same format as the overload above, taken from the given date instead of the current
