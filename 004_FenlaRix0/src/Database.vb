@@ -25,7 +25,6 @@ Public Class Database
             comm.Connection = cn
             comm.CommandText = sql
             Dim result As Integer = comm.ExecuteNonQuery()
-            ChiudiConnessione()
         Catch ex As Exception
             Throw New Exception("Errore esecuzione comando sql " & ex.Message())
         Finally
