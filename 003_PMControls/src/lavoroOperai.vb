@@ -318,7 +318,7 @@ Public Class lavoroOperai
         Dim db As New Database
         If MsgBox("Eliminare i dati selezionati?", MsgBoxStyle.YesNo, "Conferma eliminazione") = MsgBoxResult.No Then Exit Sub
         ' This runs with the current idRecord. For an entry never saved it is -1.
-        sql = "delete from cdc_operai where id = " & idRecord
+        sql = "delete from " & If(controlloOfficina, "ore_operai_officina", "cdc_operai") & " where id = " & idRecord
         Try
             db.EseguiSql(sql)
             AggiornaOreOperaio()

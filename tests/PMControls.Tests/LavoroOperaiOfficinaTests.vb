@@ -30,6 +30,18 @@ Public Class LavoroOperaiOfficinaTests
         End Using
         Assert.Equal("10", eliminata)
         Assert.Equal({"4|1"}, Righe("select id, ore from ore_operai_officina"))
+
+        ' The workers' card in workshop mode deletes its workshop row too, not the report's row with that id.
+        TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (4, @p0, 19, @p1, 5, 1, 85)", Giorno, "10")
+        Dim altra = New OreOperaiOfficina().getOreOperaiOfficinaByIntervento(6).Single
+        altra.data = Giorno
+        Dim officina As New lavoroOperai(altra)
+        Using ospite As New Ospite(officina)
+            ospite.Risposte.Enqueue(DialogResult.Yes)
+            officina.cmdEliminaControllo.PerformClick()
+        End Using
+        Assert.Empty(Righe("select id from ore_operai_officina"))
+        Assert.Equal({"4"}, Righe("select id from cdc_operai"))
     End Sub
 
     <Fact>
