@@ -23,6 +23,7 @@ Public Class frmOreOperai
             AddHandler ctrl.ControlloEliminato, AddressOf EliminaControllo
             grdOperai.Controls.Add(ctrl)
             numeroControlli += 1
+            datiInseriti.Add(opera.matricola)
         Next
         RefreshOperai()
         ' In edit mode, confirming returns to the report details and closes this form instead of

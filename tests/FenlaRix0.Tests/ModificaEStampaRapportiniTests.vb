@@ -142,18 +142,19 @@ Public Class ModificaEStampaRapportiniTests
 
     ''' <summary>
     ''' A report that already holds six workers opens for editing with them counted, so a seventh
-    ''' card cannot be added.
+    ''' card cannot be added; its workers are not offered again.
     ''' </summary>
     <Fact>
     Public Sub ModificaPersonaleContaGliOperaiDelRapportino()
         NelMenu(Sub(p)
                     Rapportino(1, 1, 1)
                     For id = 1 To 6
-                        TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (@p0, @p1, 51, @p2, 1, 1, 85)", id, Giorno, CStr(11 + id Mod 3))
+                        TestDb.Esegui("insert into cdc_operai (id, data, settimana, matricola, rapportino, ore, db) values (@p0, @p1, 51, @p2, 1, 1, 85)", id, Giorno, CStr(11 + id Mod 2))
                     Next
                     ApriDettagli(p, 0)
                     p.Esegui(Sub()
                                  Forms.DettagliRapportino.cmdModificaPersonale.PerformClick()
+                                 Assert.Equal({"13  -  Neri Paolo"}, Forms.frmOreOperai.cmbOperai.Items.Cast(Of String))
                                  Forms.frmOreOperai.cmbOperai.SelectedIndex = 0
                                  Forms.frmOreOperai.cmdAggiungi.PerformClick()
                                  Assert.Equal(6, Schede(Of lavoroOperai)(Forms.frmOreOperai).Count)
