@@ -37,8 +37,8 @@ Public Class frmPresenze
     End Sub
 
     ''' <summary>
-    ''' Pulls the first control of the next page into any page holding fewer than 6, so gaps left by
-    ''' removed workers are filled from later pages.
+    ''' Pulls controls from the start of the next page into any page holding fewer than 6 until it is
+    ''' full, so gaps left by removed workers are filled from later pages.
     ''' </summary>
     Private Sub RicompattaControlli()
         For i As Integer = 0 To Me.TabellaPresenze.TabPages.Count - 1
@@ -47,13 +47,13 @@ Public Class frmPresenze
                 'pesca il tab successivo
                 Dim secondoTab As TableLayoutPanel = Me.TabellaPresenze.TabPages(i + 1).Controls(0)
                 'verifica se contiene dei controlli, in caso pesca il primo e sposta le proprietà nel tab in analisi
-                If secondoTab.Controls.Count > 0 Then
+                While primoTab.Controls.Count < 6 And secondoTab.Controls.Count > 0
                     Dim controlloSpostato As StatoPresenza = secondoTab.Controls(0)
                     secondoTab.Controls.Remove(controlloSpostato)
                     ' Tells the moved control its new page index.
                     controlloSpostato.AggiornaScheda(i)
                     primoTab.Controls.Add(controlloSpostato)
-                End If
+                End While
                 ' Disposing the page removes it from TabellaPresenze, so the page count the loop
                 ' started with no longer holds; Exit For stops before indexing past the end.
                 If secondoTab.Controls.Count = 0 Then

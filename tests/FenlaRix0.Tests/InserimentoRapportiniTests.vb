@@ -107,6 +107,29 @@ Public Class InserimentoRapportiniTests
     End Sub
 
     ''' <summary>
+    ''' Two workers deselected from the first of two attendance pages leave no gap: the first page
+    ''' takes both cards of the second.
+    ''' </summary>
+    <Fact>
+    Public Sub PresenzeRicompattaLePagine()
+        Sessione.Base()
+        TestDb.Esegui("insert into operaio (matricola, cognome, nome, nota, capoturno, turno, attivo, visibile_capiturno) values " &
+                      "('15', 'Russo', 'Anna', '', 0, 1, 1, 1), ('16', 'Conti', 'Sara', '', 0, 1, 1, 1), ('17', 'Greco', 'Ivo', '', 0, 1, 1, 1), ('18', 'Costa', 'Elia', '', 0, 1, 1, 1)")
+        Using p As New Programma
+            Accedi(p, "pw", 0, Lunedi)
+            p.Attendi(Function() Aperta(Of frmSelezioneOperai)())
+            Premi(Of frmPresenze)(p, Function() Forms.frmSelezioneOperai.cmdContinua)
+            Dim primaPagina = p.Leggi(Function() Schede(Of StatoPresenza)(Forms.frmPresenze.TabellaPresenze.TabPages(0)).Select(Function(s) s.GetMatricola).Where(Function(m) m <> "10").Take(2).ToList)
+
+            Premi(Of frmSelezioneOperai)(p, Function() Forms.frmPresenze.cmdIndietro)
+            p.Esegui(Sub() primaPagina.ForEach(Sub(m) Tessera(m).chkSelezionato.Checked = False))
+            Premi(Of frmPresenze)(p, Function() Forms.frmSelezioneOperai.cmdContinua)
+            Assert.Equal({6}, p.Leggi(Function() Forms.frmPresenze.TabellaPresenze.TabPages.Cast(Of TabPage).Select(Function(t) t.Controls(0).Controls.Count).ToArray))
+            Assert.Empty(p.Errori)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The menu warns while a worker present for production has fewer than 8 hours, and RIEPILOGO
     ''' ORE lists just those workers; the warning goes once every one has 8.
     ''' </summary>
