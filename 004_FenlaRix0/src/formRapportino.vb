@@ -45,7 +45,11 @@ Public Class formRapportino
         ' feed another.
         Me.CreaRapportinoRipiena()
         Me.CreaRapportinoProduzione()
-        Me.CreaRapportinoScavo()
+        Try
+            Me.CreaRapportinoScavo()
+        Catch ex As Exception
+            MessageBox.Show("Errore stampa rapportino scavo", "Errore stampa rapportino", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         ' Quit comes after all three spreadsheet reports. The Word report below starts its own
         ' application and does not use Excel.
         Me.excelApp.Quit()
@@ -56,7 +60,7 @@ Public Class formRapportino
         Me.CreaRapportinoAttivita()
 
         ' The picture is read from the img folder beside the executable. Image.FromFile throws if
-        ' the file is missing, and this handler has no Try.
+        ' the file is missing, and nothing here catches that.
         Me.pictureStatus.Image = Image.FromFile(Path.Combine(My.Application.Info.DirectoryPath, "img", "report.png"))
         Me.pictureStatus.BackColor = Color.Green
         Me.lblStatus.Text = "CREAZIONE REPORT COMPLETATA" + Chr(13) + Chr(10) + "STAMPA IN CORSO..."
@@ -2281,7 +2285,7 @@ postProdEST:
     ''' <summary>
     ''' Fills the ramp excavation template for reports whose lavoro has rampe or esplorazione set,
     ''' with no zona or conteggia_sterile filter. It then writes the metres excavated in the day.
-    ''' This method has no Try, so an exception propagates to AvviaStampa.
+    ''' This method has no Try; AvviaStampa shows its error and goes on.
     ''' </summary>
     Private Sub CreaRapportinoScavo()
         Dim riga As Integer
