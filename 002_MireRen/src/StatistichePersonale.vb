@@ -640,9 +640,8 @@ Public Class StatistichePersonale
             utility.ChiudiConnessione()
 
             ' Int floors the Double quotient: 10, 11 and 11 present on three days give 32 / 3 =
-            ' 10.67 and media 10. With no day found, contaggiornate is 0, 0 / 0 is NaN and CInt
-            ' raises an error, which the Catch rethrows.
-            datiPresenti.media = CInt(Int(totPresenti / contaggiornate))
+            ' 10.67 and media 10. With no day found, media stays 0 and dettaglio is empty.
+            If contaggiornate > 0 Then datiPresenti.media = CInt(Int(totPresenti / contaggiornate))
             Return datiPresenti
         Catch ex As Exception
             utility.ChiudiConnessione()

@@ -26,6 +26,8 @@ Public Class PersonaleTests
 
         Dim presenti = statistiche.getPresentiProduzione(venerdi, sabato)
         Assert.Equal({1, 2}, {presenti.media, presenti.dettaglio.Count})
+        Dim nessuno = statistiche.getPresentiProduzione(venerdi.AddDays(7), sabato.AddDays(7))
+        Assert.Equal({0, 0}, {nessuno.media, nessuno.dettaglio.Count})
         Assert.Equal({3, 0}, {statistiche.getNumOperaiECapiturno(), statistiche.getNumSoloOperai()})
 
         ' Working days are hours / 8: 16 hours of production in Nord under talc, 12 on the ramps in Sud under cement.
