@@ -153,20 +153,21 @@ Public Class utils
 
     ''' <summary>
     ''' The security catalog is PMSecurity and the other two are PM. The demo setting is not applied
-    ''' here.
+    ''' here. As in the constructor, an empty or blank instance gives the plain host.
     ''' </summary>
     Private Sub ImpostazioniLinqDAL()
-        LinqDataAccess.LinqDALGlobals.Instance.ServerName = HostDb & "\" & IstanzaDb
+        Dim server As String = If(String.IsNullOrWhiteSpace(IstanzaDb), HostDb, HostDb & "\" & IstanzaDb)
+        LinqDataAccess.LinqDALGlobals.Instance.ServerName = server
         LinqDataAccess.LinqDALGlobals.Instance.Catalog = "PM"
         LinqDataAccess.LinqDALGlobals.Instance.User = UtenteDb
         LinqDataAccess.LinqDALGlobals.Instance.Password = PasswordDb
 
-        EVNODOR.Authorizations.DAL.AuthorizationGlobals.Instance.ServerName = HostDb & "\" & IstanzaDb
+        EVNODOR.Authorizations.DAL.AuthorizationGlobals.Instance.ServerName = server
         EVNODOR.Authorizations.DAL.AuthorizationGlobals.Instance.Catalog = "PMSecurity"
         EVNODOR.Authorizations.DAL.AuthorizationGlobals.Instance.User = UtenteDb
         EVNODOR.Authorizations.DAL.AuthorizationGlobals.Instance.Password = PasswordDb
 
-        EVNODOR.Controls.DAL.ControlsDALGlobals.Instance.ServerName = HostDb & "\" & IstanzaDb
+        EVNODOR.Controls.DAL.ControlsDALGlobals.Instance.ServerName = server
         EVNODOR.Controls.DAL.ControlsDALGlobals.Instance.Catalog = "PM"
         EVNODOR.Controls.DAL.ControlsDALGlobals.Instance.User = UtenteDb
         EVNODOR.Controls.DAL.ControlsDALGlobals.Instance.Password = PasswordDb

@@ -95,6 +95,34 @@ Public Class RapportiniTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' With an empty instance (a default SQL Server instance) the data layers that utils sets up
+    ''' reach the server by its host alone, as utils' own connection does. The settings are read once
+    ''' per application domain, so utils runs in one whose configuration has no instance.
+    ''' </summary>
+    <Fact>
+    Public Sub Utils_WithoutAnInstanceTheDataLayersReachTheServer()
+        Dati.Prepara()
+        Dati.Rapportino(1, Giorno, 1, 1, True)
+        Dim configurazione As String = Path.GetTempFileName()
+        File.WriteAllText(configurazione, File.ReadAllText(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile).Replace("SQLEXPRESS", ""))
+        Dim dominio = AppDomain.CreateDomain("SenzaIstanza", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = configurazione})
+        Try
+            dominio.DoCallBack(AddressOf ContaIRapportiniConIlDataLayer)
+        Finally
+            AppDomain.Unload(dominio)
+            File.Delete(configurazione)
+        End Try
+    End Sub
+
+    Private Shared Sub ContaIRapportiniConIlDataLayer()
+        EntityFrameworkResources.Resolver.Register()
+        Dim senzaIstanza As New utils
+        Using produzione = LinqDataAccess.LinqDALGlobals.Instance.GetNewProduzioneDataContext()
+            Assert.Equal(1, produzione.rapportino.Count())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Materiali_VerificaConsumi_ReadsAvailabilityAndCostFromTheStockWorkbook()
         Dati.Prepara()
