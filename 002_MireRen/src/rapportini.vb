@@ -191,6 +191,8 @@ Public Class rapportini
             utility.ChiudiConnessione()
             Return dati
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
+            utility.ChiudiConnessione()
             Throw New Exception("Errore caricamento dati rapportini. " & ex.Message)
         End Try
     End Function
