@@ -53,6 +53,7 @@ Public Class frmPresenze
                     ' Tells the moved control its new page index.
                     controlloSpostato.AggiornaScheda(i)
                     primoTab.Controls.Add(controlloSpostato)
+                    controlloSpostato.Dock = DockStyle.Fill
                 End While
                 ' Disposing the page removes it from TabellaPresenze, so the page count the loop
                 ' started with no longer holds; Exit For stops before indexing past the end.

@@ -108,7 +108,7 @@ Public Class InserimentoRapportiniTests
 
     ''' <summary>
     ''' Two workers deselected from the first of two attendance pages leave no gap: the first page
-    ''' takes both cards of the second.
+    ''' takes both cards of the second, and they are as wide as the cards already there.
     ''' </summary>
     <Fact>
     Public Sub PresenzeRicompattaLePagine()
@@ -125,6 +125,7 @@ Public Class InserimentoRapportiniTests
             p.Esegui(Sub() primaPagina.ForEach(Sub(m) Tessera(m).chkSelezionato.Checked = False))
             Premi(Of frmPresenze)(p, Function() Forms.frmSelezioneOperai.cmdContinua)
             Assert.Equal({6}, p.Leggi(Function() Forms.frmPresenze.TabellaPresenze.TabPages.Cast(Of TabPage).Select(Function(t) t.Controls(0).Controls.Count).ToArray))
+            Assert.Single(p.Leggi(Function() Schede(Of StatoPresenza)(Forms.frmPresenze.TabellaPresenze).Select(Function(s) s.Width).Distinct.ToList))
             Assert.Empty(p.Errori)
         End Using
     End Sub
